@@ -1,0 +1,29 @@
+Option Compare Binary
+Option Explicit On
+Option Strict On
+
+Friend Module ModClsTables
+
+#Region "I) Constantes & Types & Variables"
+
+    '################################################
+    '# Propriétés
+    '################################################
+    '------------------------
+    '- choix de comparaison -
+    '------------------------
+    '>>> (classement , recherche) --> EComparer
+    Public Enum ECompare
+        ''' <summary>
+        ''' Texte is 0, so an ECompare variable never assigned reads as Texte; members number in
+        ''' declaration order.
+        ''' </summary>
+        Texte
+        Nombre
+        Numéro
+        Décimal
+    End Enum
+
+#End Region
+
+End Module
