@@ -24,6 +24,13 @@ Friend Module ModClsTables
         Décimal
     End Enum
 
+    '------------------------
+    '- séparateurs des lignes d'équipes : club=équipes¹réel masculin¹réel féminin, équipes séparées par ² -
+    '------------------------
+    Public Const CSEPARATEUR1 As String = "="
+    Public Const CSEPARATEUR2 As String = "¹"
+    Public Const CSEPARATEUR4 As String = "²"
+
 #End Region
 
 End Module

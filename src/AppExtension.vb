@@ -1,0 +1,2 @@
+Namespace AppExtension
+End Namespace
