@@ -29,7 +29,7 @@ Class ClsEquipeListe
                     Add(Club, EquipeClub)
                 End If
 
-                If Not Table1(1) Then
+                If Not String.IsNullOrEmpty(Table1(1)) Then
                     Dim Table2 As New ClsTable(Table1.ItemTrim(1), CSEPARATEUR2, 3, vSépàppliquer:="")
                     Dim TableEquipe As String() = (New ClsTable(Table2.ItemTrim(0), CSEPARATEUR4, 0, vSépàppliquer:="")).ToArray
                     For Each ChaineEquipe In TableEquipe
@@ -82,7 +82,7 @@ Class ClsEquipeListe
             Dim Chaine As String = If(Table2.Count = 0, String.Empty, EquipeClub.AClub & "=" & Table2.Join("²"))
             Table2 = Nothing
             ' Only the team window appends the club's real counts after its team list.
-            If AFenêtre = EFenêtre.Equipe AndAlso Not String.IsNullOrEmpty(Chaine) Then
+            If AFenêtre = EFenêtre.Préparation AndAlso Not String.IsNullOrEmpty(Chaine) Then
                 Chaine = (New ClsTable(3) From {Chaine, EquipeClub.ARéelMasculin, EquipeClub.ARéelFéminin}).Join("¹")
             End If
             Table1.Add(Chaine)
@@ -153,8 +153,8 @@ Class ClsEquipeListe
                 If Not (Equipe Is vEquipe) Then
                     ' A team with no court or no slot, on either side, is never reported as
                     ' clashing.
-                    If Not Equipe.ATerrain = ETerrain.Inconnu AndAlso Not Equipe.ARang = ERang.Aucun AndAlso
-                        Not vEquipe.ATerrain = ETerrain.Inconnu AndAlso Not vEquipe.ARang = ERang.Aucun Then
+                    If Not Equipe.ATerrain = ETerrain.Sans AndAlso Not Equipe.ARang = ERang.Sans AndAlso
+                        Not vEquipe.ATerrain = ETerrain.Sans AndAlso Not vEquipe.ARang = ERang.Sans Then
 
 
                         ' Packs hall, court and slot into one number as (salle-1)*100 +

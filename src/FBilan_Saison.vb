@@ -106,7 +106,7 @@ Partial Friend Class FBilan_Saison
                                                                      New ClsCache(0, 10, 12, "U7", 1),
                                                                      New ClsCache(0, 14, 16, "Total", 1)},
                             EGrille.Sélect, 19)
-            .Set_Column_HeaderAlignment(New Integer() {0}, DataGridViewContentAlignment.MiddleCenter)
+            .Column_HeaderAlignment(New Integer() {0}) = DataGridViewContentAlignment.MiddleCenter
             .Column_Init(New ClsTriColumns(SortOrder.Ascending, 0, 1), , 37 + CFormBounds.Delta_Height, ScrollBars.Vertical, 1, , , True)
             .Column_Ajuste(1)
         End With

@@ -273,8 +273,8 @@ Friend Class FSaisieCouleurs
             With .DefaultCellStyle
                 .BackColor = AColorModifié(ECouleurs.Grille_Fond)
                 .ForeColor = AColorModifié(ECouleurs.Grille_Ecriture)
-                .SelectionBackColor = AColorModifié(ECouleurs.SélectionFond)
-                .SelectionForeColor = AColorModifié(ECouleurs.SélectionEcriture)
+                .SelectionBackColor = AColorModifié(ECouleurs.Sélection_Fond)
+                .SelectionForeColor = AColorModifié(ECouleurs.Sélection_Ecriture)
             End With
             With .ColumnHeadersDefaultCellStyle
                 .BackColor = AColorModifié(ECouleurs.Grille_Cadre)

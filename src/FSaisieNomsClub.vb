@@ -31,7 +31,7 @@ Friend Class FSaisieNomsClub
       .Texte_Initialisation = String.Empty
       .Enabled = False
     End With
-    U_TriColumn.set_Tag_Enum(GetType(ELTri), ELTri.Abrégé)
+    U_TriColumn.Tag_Enum(GetType(ELTri)) = ELTri.Abrégé
     AModifié = New List(Of ClsNomClub)
     ' Each club is copied so that town edits and deletions leave AOrigine intact, because the
     ' Valider check compares against it.

@@ -4,7 +4,7 @@ Option Strict On
 Friend Module ModBounds
 
     ''' <summary>
-    ''' Values run 0 to 5 in declaration order; reordering members renumbers them.
+    ''' Values run 0 to 7 in declaration order; reordering members renumbers them.
     ''' </summary>
     Public Enum EFormatSize
         Normal
@@ -13,6 +13,13 @@ Friend Module ModBounds
         Maximized
         Attaché
         Libre
+        MaxScreen
+        MaxWithButton
+    End Enum
+
+    Public Enum EDettails
+        Non
+        Oui
     End Enum
 
 End Module

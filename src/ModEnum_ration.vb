@@ -86,6 +86,13 @@ Module ModEnumération
 
     End Enum
 
+    Public Enum ECSMSexe
+
+        Masculin
+        Féminin
+
+    End Enum
+
     Public Enum EFenêtre
 
         Préparation
