@@ -108,8 +108,22 @@ Friend Class ClsImprimeCahier
         End Try
     End Function
 
+    ''' <summary>
+    ''' Each page goes to the printer as the image that the preview shows, twice as fine, placed in
+    ''' points: Mono's printer graphics do not keep GDI+'s display unit.
+    ''' </summary>
     Private Sub SP_PrintPage(sender As Object, e As PrintPageEventArgs)
-        SP_Page(e.Graphics, AImprimées, APage, False)
+        Dim lTaille = ADéfinitions.ASizePage
+        Using lImage As New Bitmap(lTaille.Width * 2, lTaille.Height * 2)
+            lImage.SetResolution(100, 100)
+            Using lGraphics = Graphics.FromImage(lImage)
+                lGraphics.Clear(Color.White)
+                lGraphics.ScaleTransform(2, 2)
+                SP_Page(lGraphics, AImprimées, APage, False)
+            End Using
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.DrawImage(lImage, New RectangleF(0, 0, lTaille.Width * 0.72F, lTaille.Height * 0.72F))
+        End Using
         APage += 1
         e.HasMorePages = APage <= ADernière
     End Sub

@@ -150,7 +150,7 @@ Friend Class FPrincipale
         Dim lListe = CListeSaison(CChoix.ASaison)
         Dim lCombos As New ClsCombos(lListe.Count)
         For Each lSite In lListe.Values
-            lCombos.Add(New ClsCombo(lSite, $"{lSite.ACatégorie} {lSite.AConférence} {lSite.AIndex} :{lSite.ANomDate.ToString(CDateLong)} {lSite.ANomVille}", lCombos.Count, lSite.AName))
+            lCombos.Add(New ClsCombo(lSite, $"{lSite.ACatégorie} {lSite.AConférence} {lSite.AIndex} : {lSite.ANomDate.ToString(CDateLong)} {lSite.ANomVille}", lCombos.Count, lSite.AName))
         Next
         U_Site(ADimension, lCombos, 2) = CChoix.AName
         Dim lExiste = lListe.ContainsValue(CChoix)

@@ -8,7 +8,7 @@ Friend Class UDate
     Public Event ChangeTexte()
 
     Private ReadOnly V_Titre As New Label With {.TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}
-    Private ReadOnly V_Date As New DateTimePicker With {.Format = DateTimePickerFormat.Custom, .CustomFormat = CDateJour}
+    Private ReadOnly V_Date As New DateTimePicker With {.Format = DateTimePickerFormat.Custom, .CustomFormat = CDateLong}
     Private AAlign As Integer
     Private AOrigine As Date
     Private ACalcul As Boolean

@@ -44,7 +44,7 @@ Friend Class UEcran
         AHauteur = vHauteurLigne
         V_Grille.Columns.Clear()
         For Each lColumn In vColumns
-            Dim lColonne As New DataGridViewTextBoxColumn With {.HeaderText = lColumn.ATitre, .Width = Math.Max(2, lColumn.ALargeur), .MinimumWidth = 2,
+            Dim lColonne As New DataGridViewTextBoxColumn With {.HeaderText = lColumn.ATitre, .MinimumWidth = 2, .Width = Math.Max(2, lColumn.ALargeur),
                 .Visible = lColumn.AVisible, .SortMode = DataGridViewColumnSortMode.Programmatic}
             lColonne.DefaultCellStyle.WrapMode = DataGridViewTriState.True
             V_Grille.Columns.Add(lColonne)
