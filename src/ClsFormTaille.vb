@@ -23,7 +23,8 @@ Friend Class ClsFormTaille
             .KeyPreview = True
             .AcceptButton = vValider
             .CancelButton = vQuitter
-            If vFond IsNot Nothing Then vFond.BackColor = Color.FromKnownColor(If(CFond = EFond.GrisFoncé, KnownColor.DimGray, KnownColor.Control))
+            ' The projection windows keep the background of their own colours.
+            If vFond IsNot Nothing AndAlso vFormat <> EFormatSize.MaxScreen AndAlso vFormat <> EFormatSize.MaxWithButton Then vFond.BackColor = Color.FromKnownColor(If(CFond = EFond.GrisFoncé, KnownColor.DimGray, KnownColor.Control))
             Dim lEcran = Screen.PrimaryScreen.WorkingArea
             Select Case vFormat
                 Case EFormatSize.MaxScreen

@@ -298,7 +298,8 @@ Friend Class FProjection
             ' The grid is shrunk to its visible rows and columns plus 2 for the border, then
             ' centred in vLargeur.
             vHeight = .ColumnHeadersHeight + .Rows.GetRowsHeight(Windows.Forms.DataGridViewElementStates.Visible) + 2
-            vWidthT = .Columns.GetColumnsWidth(Windows.Forms.DataGridViewElementStates.Visible) + 2
+            ' Mono's GetColumnsWidth always gives 0, so the visible widths are summed here.
+            vWidthT = .Columns.Cast(Of DataGridViewColumn).Where(Function(vColonne) vColonne.Visible).Sum(Function(vColonne) vColonne.Width) + 2
 
             .Size = New Drawing.Size(vWidthT, vHeight)
             .Left = V_Logo_JALMELIA.Left + (vLargeur - .Width) \ 2

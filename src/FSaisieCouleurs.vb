@@ -216,7 +216,8 @@ Friend Class FSaisieCouleurs
 
             .Enabled = False
             ' This shrinks the grid to the exact content plus the 2-pixel border.
-            .Size = New Size(.Columns.GetColumnsWidth(DataGridViewElementStates.Visible) + 2, .ColumnHeadersHeight + .Rows.GetRowsHeight(DataGridViewElementStates.Visible) + 2)
+            ' Mono's GetColumnsWidth always gives 0, so the visible widths are summed here.
+            .Size = New Size(.Columns.Cast(Of DataGridViewColumn).Where(Function(vColonne) vColonne.Visible).Sum(Function(vColonne) vColonne.Width) + 2, .ColumnHeadersHeight + .Rows.GetRowsHeight(DataGridViewElementStates.Visible) + 2)
         End With
     End Sub
 

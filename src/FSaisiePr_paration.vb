@@ -436,7 +436,7 @@ Friend Class FSaisiePréparation
 
         B_Valider_Réel.Enabled = U_Masculin_Réel.Modifier OrElse U_Féminin_Réel.Modifier
 
-        U_Edition.Enabled(ELFichier.Transfert) = CChoix(0).Count <> 0
+        U_Fichier.Enabled(ELFichier.Transfert) = CChoix(0).Count <> 0
 
     End Sub
 

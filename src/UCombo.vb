@@ -30,6 +30,7 @@ Friend Class UCombo
         End Get
         Set(vTexte As String)
             V_Titre.Text = vTexte
+            SP_Disposition()
         End Set
     End Property
 
@@ -168,9 +169,10 @@ Friend Class UCombo
     Protected Overrides Sub SP_Disposition()
         If V_Combo Is Nothing Then Return
         Dim lZone = AZone
-        V_Titre.SetBounds(lZone.Left, lZone.Top, AAlign, lZone.Height)
-        V_Titre.Visible = AAlign > 0
-        V_Combo.SetBounds(lZone.Left + AAlign, lZone.Top, Math.Max(10, lZone.Width - AAlign), lZone.Height)
+        Dim lAlign = If(String.IsNullOrEmpty(V_Titre.Text), 0, AAlign)
+        V_Titre.SetBounds(lZone.Left, lZone.Top, lAlign, lZone.Height)
+        V_Titre.Visible = lAlign > 0
+        V_Combo.SetBounds(lZone.Left + lAlign, lZone.Top, Math.Max(10, lZone.Width - lAlign), lZone.Height)
     End Sub
 
     Private Shared Function SP_Champ(vCombo As ClsCombo, vChamp As Integer) As String

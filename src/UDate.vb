@@ -26,6 +26,7 @@ Friend Class UDate
         End Get
         Set(vTexte As String)
             V_Titre.Text = vTexte
+            SP_Disposition()
         End Set
     End Property
 
@@ -98,9 +99,10 @@ Friend Class UDate
     Protected Overrides Sub SP_Disposition()
         If V_Date Is Nothing Then Return
         Dim lZone = AZone
-        V_Titre.SetBounds(lZone.Left, lZone.Top, AAlign, lZone.Height)
-        V_Titre.Visible = AAlign > 0
-        V_Date.SetBounds(lZone.Left + AAlign, lZone.Top, Math.Max(10, lZone.Width - AAlign), lZone.Height)
+        Dim lAlign = If(String.IsNullOrEmpty(V_Titre.Text), 0, AAlign)
+        V_Titre.SetBounds(lZone.Left, lZone.Top, lAlign, lZone.Height)
+        V_Titre.Visible = lAlign > 0
+        V_Date.SetBounds(lZone.Left + lAlign, lZone.Top, Math.Max(10, lZone.Width - lAlign), lZone.Height)
     End Sub
 
     Private Sub SP_Date(vDate As Date)

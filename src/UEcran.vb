@@ -274,12 +274,14 @@ Friend Class UEcran
     ''' Where a band stands now: in the header, over data rows, or over the last row.
     ''' </summary>
     Private Function SP_Zone(vCache As ClsCache) As Rectangle
-        If vCache.AColonneDébut >= V_Grille.Columns.Count Then Return Rectangle.Empty
-        Dim lGauche = V_Grille.GetColumnDisplayRectangle(vCache.AColonneDébut, False)
-        Dim lDroite = V_Grille.GetColumnDisplayRectangle(Math.Min(vCache.AColonneFin, V_Grille.Columns.Count - 1), False)
-        If lGauche.Width = 0 AndAlso lDroite.Width = 0 Then Return Rectangle.Empty
-        Dim lX1 = If(lGauche.Width = 0, lDroite.Left, lGauche.Left)
-        Dim lX2 = If(lDroite.Width = 0, lGauche.Right, lDroite.Right)
+        Dim lColonnes = Rectangle.Empty
+        For lI = vCache.AColonneDébut To Math.Min(vCache.AColonneFin, V_Grille.Columns.Count - 1)
+            Dim lColonne = V_Grille.GetColumnDisplayRectangle(lI, True)
+            If lColonne.Width > 0 Then lColonnes = If(lColonnes.IsEmpty, lColonne, Rectangle.Union(lColonnes, lColonne))
+        Next
+        If lColonnes.IsEmpty Then Return Rectangle.Empty
+        Dim lX1 = lColonnes.Left
+        Dim lX2 = lColonnes.Right
         Dim lLigne = If(vCache.ALigne < 0, ABandes + V_Grille.Rows.Count, vCache.ALigne)
         If lLigne <= ABandes Then Return Rectangle.FromLTRB(lX1, lLigne * AHauteur, lX2, Math.Min(lLigne + vCache.AHauteur, ABandes + 1) * AHauteur)
         Dim lPremière = lLigne - ABandes - 1

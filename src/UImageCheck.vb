@@ -7,7 +7,7 @@ Friend Class UImageCheck
 
     Public Event Change(vType As Boolean)
 
-    Private ReadOnly V_Zoom As New NumericUpDown With {.Minimum = 10, .Maximum = 200, .Increment = 10, .Value = 60}
+    Private ReadOnly V_Zoom As New NumericUpDown With {.Minimum = 10, .Maximum = 200, .Increment = 10, .Value = 50}
     Private ReadOnly V_Grille As New CheckBox With {.Text = "Grille"}
     Private ReadOnly V_Fond As New CheckBox With {.Text = "Fond"}
     Private ReadOnly V_Imprime As New Button With {.Text = "Imprimer"}
