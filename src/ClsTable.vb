@@ -86,16 +86,14 @@ Friend Class ClsTable
     End Function
 
     ''' <summary>
-    ''' A CSV line: an item holding the separator, a quote or a line break is put between quotes,
-    ''' its quotes doubled.
+    ''' A CSV line. An item may hold several fields already joined by the separator; a line break
+    ''' becomes a space and an item with a quote is put between quotes, its quotes doubled.
     ''' </summary>
     Public Function JoinCSV(vSéparateur As String) As String
         Dim lTable As New ClsTable(Count)
         For Each lTexte In ToArray()
-            If lTexte Is Nothing Then lTexte = String.Empty
-            If lTexte.Contains(vSéparateur) OrElse lTexte.Contains("""") OrElse lTexte.Contains(vbCr) OrElse lTexte.Contains(vbLf) Then
-                lTexte = """" & lTexte.Replace("""", """""") & """"
-            End If
+            lTexte = If(lTexte, String.Empty).Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
+            If lTexte.Contains("""") Then lTexte = """" & lTexte.Replace("""", """""") & """"
             lTable.Add(lTexte)
         Next
         Return lTable.Join(vSéparateur)

@@ -27,9 +27,9 @@ Public Class TestsTable
     End Sub
 
     <Fact>
-    Public Sub JoinCSV_Met_Entre_Guillemets()
-        Dim lTable As New ClsTable({"Club", "A;B", "dit ""x""", String.Empty})
-        Assert.Equal("Club;""A;B"";""dit """"x"""""";", lTable.JoinCSV(";"))
+    Public Sub JoinCSV_Garde_Les_Champs_Et_Les_Lignes()
+        Dim lTable As New ClsTable({"Club", "U11;;;", "dit ""x""", "A" & vbCrLf & "B", String.Empty})
+        Assert.Equal("Club;U11;;;;""dit """"x"""""";A B;", lTable.JoinCSV(";"))
         Assert.Equal("5=1²2", New ClsTable(2) From {"5=1²2", String.Empty}.Join(String.Empty))
         Dim lTest As New ClsTable
         lTest.Add_Test(String.Empty)
