@@ -115,6 +115,14 @@ Friend Class ClsScénario
         GetType(DataGridView).GetMethod("OnCellMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lGrille, {New DataGridViewCellMouseEventArgs(vColonne, vLigne, 1, 1, lSouris)})
     End Sub
 
+    ''' <summary>
+    ''' A click on the header of column vColonne of the grid vNom.
+    ''' </summary>
+    Public Shared Sub SPC_Entête(vForm As Control, vNom As String, vColonne As Integer)
+        Dim lSouris As New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(SPC_Grille(vForm, vNom), {New DataGridViewCellMouseEventArgs(vColonne, -1, 1, 1, lSouris)})
+    End Sub
+
     Public Shared Function SPC_Grille(vForm As Control, vNom As String) As DataGridView
         Return SPC_Controle(Of Control)(vForm, vNom).Controls.OfType(Of DataGridView).Single
     End Function

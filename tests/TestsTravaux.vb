@@ -275,4 +275,29 @@ Public Class TestsTravaux
                                          End Sub)).Joue()
     End Sub
 
+    ''' <summary>
+    ''' Prints the second page only on the machine's printer (CUPS-PDF), whose PDF then holds one page.
+    ''' </summary>
+    <Fact>
+    Public Sub Aperçu_Et_Impression()
+        Dim lDossierPDF = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim lAvant = If(IO.Directory.Exists(lDossierPDF), IO.Directory.GetFiles(lDossierPDF), {})
+        SP_Fin(SP_Travail(New ClsScénario, "Feuilles de marque").
+            Etape(Of FPréviewImprimante)(Sub(vForm)
+                                             Assert.True(ClsScénario.SPC_Controle(Of Button)(vForm, "B_Imprime").Enabled, "Aucune imprimante")
+                                             ClsScénario.SPC_Saisie(vForm, "U_Page_De", "2")
+                                             Assert.True(ClsScénario.SPC_Controle(Of RadioButton)(vForm, "B_Pages").Checked)
+                                             ClsScénario.SPC_Clic(vForm, "B_Imprime")
+                                         End Sub)).Joue()
+        Dim lPDF As String = Nothing
+        For lAttente = 1 To 60
+            lPDF = If(IO.Directory.Exists(lDossierPDF), IO.Directory.GetFiles(lDossierPDF).Except(lAvant).FirstOrDefault, Nothing)
+            If lPDF IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Assert.NotNull(lPDF)
+        Threading.Thread.Sleep(500)
+        Assert.Contains("/Count 1", IO.File.ReadAllText(lPDF, Text.Encoding.GetEncoding(28591)))
+    End Sub
+
 End Class
