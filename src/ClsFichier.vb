@@ -7,7 +7,7 @@ Friend Class ClsFichier
     Public ReadOnly APath As String
 
     Public Sub New(vRépertoire As String, vNom As String, vExtension As String)
-        APath = vRépertoire & If(vRépertoire.EndsWith("\"), String.Empty, "\") & vNom & "." & vExtension
+        APath = SPP_Nom_Fichier(vRépertoire, $"{vNom}.{vExtension}")
     End Sub
 
     ''' <summary>

@@ -120,11 +120,12 @@ Friend Class ClsTable
     End Function
 
     ''' <summary>
-    ''' The date as the current culture writes it; unreadable text gives vDéfaut.
+    ''' The date as the current culture writes it, else as day/month/year; unreadable text gives
+    ''' vDéfaut.
     ''' </summary>
     Public Function ItemDate(vIndex As Integer, vDéfaut As Date) As Date
         Dim lRésultat As Date
-        Return If(Date.TryParse(ItemTrim(vIndex), lRésultat), lRésultat.Date, vDéfaut.Date)
+        Return If(Date.TryParse(ItemTrim(vIndex), lRésultat), lRésultat.Date, SPC_ConvDate(ItemTrim(vIndex), vDéfaut))
     End Function
 
     ''' <summary>
