@@ -8,90 +8,33 @@ Friend Class UButtons
 
     Public Shadows Event MouseUp(vMouseButtons As Boolean, vTagRow As Object)
 
-    Private ReadOnly ABoutons As New List(Of Control)
-    Private AHauteurs As String = String.Empty
-
     Public Property ValeurConfirmation As Boolean
-
-    Public Property ValeurCadre As String
-        Get
-            Return Text
-        End Get
-        Set(vTexte As String)
-            Text = vTexte
-        End Set
-    End Property
-
-    Public Property ValeurTextes As String
-        Get
-            Return String.Join(";", ABoutons.ConvertAll(Function(vBouton) vBouton.Text))
-        End Get
-        Set(vTextes As String)
-            For Each lBouton In ABoutons
-                lBouton.Dispose()
-            Next
-            ABoutons.Clear()
-            For Each lTexte In New ClsTable(vTextes, ";", 0, "", "")
-                Dim lBouton As New Button With {.Text = lTexte, .Tag = ABoutons.Count, .UseVisualStyleBackColor = False}
-                AddHandler lBouton.Click, Sub(vBouton, e) SP_Clic(DirectCast(vBouton, Control), False)
-                AddHandler lBouton.MouseUp, Sub(vBouton, e) If e.Button = MouseButtons.Right Then SP_Clic(DirectCast(vBouton, Control), True)
-                ABoutons.Add(lBouton)
-                Controls.Add(lBouton)
-            Next
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurHeights As String
-        Get
-            Return AHauteurs
-        End Get
-        Set(vHauteurs As String)
-            AHauteurs = vHauteurs
-            SP_Disposition()
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' Gives the buttons the values of the enum vType, in order.
-    ''' </summary>
-    Public WriteOnly Property Tag_Enum As Type
-        Set(vType As Type)
-            Dim lValeurs = [Enum].GetValues(vType)
-            For lI = 0 To Math.Min(ABoutons.Count, lValeurs.Length) - 1
-                ABoutons(lI).Tag = lValeurs.GetValue(lI)
-            Next
-        End Set
-    End Property
-
-    Public WriteOnly Property Texte(vIndex As Integer) As String
-        Set(vTexte As String)
-            ABoutons(vIndex).Text = vTexte
-        End Set
-    End Property
 
     Public Overloads Property Enabled(vIndex As Integer) As Boolean
         Get
-            Return ABoutons(vIndex).Enabled
+            Return AParts(vIndex).Enabled
         End Get
         Set(vValeur As Boolean)
-            ABoutons(vIndex).Enabled = vValeur
+            AParts(vIndex).Enabled = vValeur
         End Set
     End Property
 
     Public Overloads WriteOnly Property BackColor(vIndex As Integer) As KnownColor
         Set(vCouleur As KnownColor)
-            ABoutons(vIndex).BackColor = Color.FromKnownColor(vCouleur)
+            AParts(vIndex).BackColor = Color.FromKnownColor(vCouleur)
         End Set
     End Property
 
     Public Function Get_Bouton(vIndex As Integer) As Control
-        Return ABoutons(vIndex)
+        Return AParts(vIndex)
     End Function
 
-    Protected Overrides Sub SP_Disposition()
-        If ABoutons IsNot Nothing Then SP_Empilement(ABoutons, AHauteurs)
-    End Sub
+    Protected Overrides Function SP_Part(vTexte As String) As Control
+        Dim lBouton As New Button With {.Text = vTexte, .UseVisualStyleBackColor = False}
+        AddHandler lBouton.Click, Sub(vBouton, e) SP_Clic(DirectCast(vBouton, Control), False)
+        AddHandler lBouton.MouseUp, Sub(vBouton, e) If e.Button = MouseButtons.Right Then SP_Clic(DirectCast(vBouton, Control), True)
+        Return lBouton
+    End Function
 
     Private Sub SP_Clic(vBouton As Control, vDroit As Boolean)
         If ValeurConfirmation AndAlso Not TypeOf FindForm() Is FQuestion Then

@@ -9,50 +9,15 @@ Friend Class UCombo
     Public Event ChangeTexte()
     Public Shadows Event MouseUp()
 
-    Private ReadOnly V_Titre As New Label With {.TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}
     Private ReadOnly V_Combo As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
-    Private AAlign As Integer
     Private AOrigine As String = String.Empty
     Private ACalcul As Boolean
 
     Public Sub New()
-        Controls.Add(V_Titre)
-        Controls.Add(V_Combo)
+        SP_Saisie(V_Combo)
         AddHandler V_Combo.SelectedIndexChanged, AddressOf SP_SelectedIndexChanged
         AddHandler V_Combo.MouseUp, Sub() RaiseEvent MouseUp()
-        SP_Disposition()
     End Sub
-
-#Region "Valeurs du concepteur"
-    Public Property ValeurTitre As String
-        Get
-            Return V_Titre.Text
-        End Get
-        Set(vTexte As String)
-            V_Titre.Text = vTexte
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurAlign As Integer
-        Get
-            Return AAlign
-        End Get
-        Set(vAlign As Integer)
-            AAlign = vAlign
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurCadre As String
-        Get
-            Return Text
-        End Get
-        Set(vTexte As String)
-            Text = vTexte
-        End Set
-    End Property
-#End Region
 
 #Region "Valeurs"
     ''' <summary>
@@ -166,15 +131,6 @@ Friend Class UCombo
 #End Region
 
 #Region "Supports"
-    Protected Overrides Sub SP_Disposition()
-        If V_Combo Is Nothing Then Return
-        Dim lZone = AZone
-        Dim lAlign = If(String.IsNullOrEmpty(V_Titre.Text), 0, AAlign)
-        V_Titre.SetBounds(lZone.Left, lZone.Top, lAlign, lZone.Height)
-        V_Titre.Visible = lAlign > 0
-        V_Combo.SetBounds(lZone.Left + lAlign, lZone.Top, Math.Max(10, lZone.Width - lAlign), lZone.Height)
-    End Sub
-
     Private Shared Function SP_Champ(vCombo As ClsCombo, vChamp As Integer) As String
         Select Case vChamp
             Case 0 : Return vCombo.AIndex.ToString

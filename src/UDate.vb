@@ -7,38 +7,14 @@ Friend Class UDate
 
     Public Event ChangeTexte()
 
-    Private ReadOnly V_Titre As New Label With {.TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}
     Private ReadOnly V_Date As New DateTimePicker With {.Format = DateTimePickerFormat.Custom, .CustomFormat = CDateLong}
-    Private AAlign As Integer
     Private AOrigine As Date
     Private ACalcul As Boolean
 
     Public Sub New()
-        Controls.Add(V_Titre)
-        Controls.Add(V_Date)
+        SP_Saisie(V_Date)
         AddHandler V_Date.ValueChanged, AddressOf SP_ValueChanged
-        SP_Disposition()
     End Sub
-
-    Public Property ValeurTitre As String
-        Get
-            Return V_Titre.Text
-        End Get
-        Set(vTexte As String)
-            V_Titre.Text = vTexte
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurAlign As Integer
-        Get
-            Return AAlign
-        End Get
-        Set(vAlign As Integer)
-            AAlign = vAlign
-            SP_Disposition()
-        End Set
-    End Property
 
     ''' <summary>
     ''' The date, moved into the season that starts in July of vAnnée, as origin.
@@ -94,15 +70,6 @@ Friend Class UDate
 
     Public Sub PrésentModifier(ByRef vPrésent As Boolean, ByRef vModif As Boolean)
         vModif = vModif OrElse Get_Date() <> AOrigine
-    End Sub
-
-    Protected Overrides Sub SP_Disposition()
-        If V_Date Is Nothing Then Return
-        Dim lZone = AZone
-        Dim lAlign = If(String.IsNullOrEmpty(V_Titre.Text), 0, AAlign)
-        V_Titre.SetBounds(lZone.Left, lZone.Top, lAlign, lZone.Height)
-        V_Titre.Visible = lAlign > 0
-        V_Date.SetBounds(lZone.Left + lAlign, lZone.Top, Math.Max(10, lZone.Width - lAlign), lZone.Height)
     End Sub
 
     Private Sub SP_Date(vDate As Date)

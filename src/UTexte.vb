@@ -8,9 +8,7 @@ Friend Class UTexte
 
     Public Event ChangeTexte()
 
-    Private ReadOnly V_Titre As New Label With {.TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}
     Private ReadOnly V_Texte As New TextBox
-    Private AAlign As Integer
     Private AASCII As EASCII
     Private AOrigine As String = String.Empty
     Private ACalcul As Boolean
@@ -18,43 +16,12 @@ Friend Class UTexte
     Private AColorText As Boolean = True
 
     Public Sub New()
-        Controls.Add(V_Titre)
-        Controls.Add(V_Texte)
+        SP_Saisie(V_Texte)
         AddHandler V_Texte.KeyPress, AddressOf SP_KeyPress
         AddHandler V_Texte.TextChanged, AddressOf SP_TextChanged
-        SP_Disposition()
     End Sub
 
 #Region "Valeurs du concepteur"
-    Public Property ValeurTitre As String
-        Get
-            Return V_Titre.Text
-        End Get
-        Set(vTexte As String)
-            V_Titre.Text = vTexte
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurAlign As Integer
-        Get
-            Return AAlign
-        End Get
-        Set(vAlign As Integer)
-            AAlign = vAlign
-            SP_Disposition()
-        End Set
-    End Property
-
-    Public Property ValeurCadre As String
-        Get
-            Return Text
-        End Get
-        Set(vTexte As String)
-            Text = vTexte
-        End Set
-    End Property
-
     Public Property ValeurASCII As EASCII
         Get
             Return AASCII
@@ -189,15 +156,6 @@ Friend Class UTexte
 #End Region
 
 #Region "Supports"
-    Protected Overrides Sub SP_Disposition()
-        If V_Texte Is Nothing Then Return
-        Dim lZone = AZone
-        Dim lAlign = If(String.IsNullOrEmpty(V_Titre.Text), 0, AAlign)
-        V_Titre.SetBounds(lZone.Left, lZone.Top, lAlign, lZone.Height)
-        V_Titre.Visible = lAlign > 0
-        V_Texte.SetBounds(lZone.Left + lAlign, lZone.Top, Math.Max(10, lZone.Width - lAlign), lZone.Height)
-    End Sub
-
     Private Sub SP_Texte(vTexte As String)
         ACalcul = True
         V_Texte.Text = vTexte
