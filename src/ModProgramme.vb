@@ -12,7 +12,7 @@ Module ModProgramme
 
 			' A second copy exits with only a sound unless "Test" was passed, which skips the
 			' check on running processes of the same name.
-			If CTest OrElse Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName()).Length <= 1 Then
+			If CTest OrElse SP_Copies() <= 1 Then
 				Application.EnableVisualStyles()
 				' Assigning an empty string deletes Debugger.txt and Debugger.fem, so each run
 				' starts with fresh logs. Deletion happens whatever Sortie_Debugger holds.
@@ -142,6 +142,21 @@ Module ModProgramme
 		If vMe IsNot Nothing Then GC.SuppressFinalize(vMe)
 
 	End Sub
+	''' <summary>
+	''' The running copies of the program. Under Mono every program runs as mono-sgen, so a copy is
+	''' known by its command line.
+	''' </summary>
+	Private Function SP_Copies() As Integer
+		Dim lNom As String = Process.GetCurrentProcess.ProcessName()
+		If Type.GetType("Mono.Runtime") Is Nothing Then Return Process.GetProcessesByName(lNom).Length
+		Return Process.GetProcesses.Count(Function(vProcess)
+												   Try
+													   Return IO.File.ReadAllText($"/proc/{vProcess.Id}/cmdline").Contains(lNom & ".exe")
+												   Catch ex As IO.IOException
+													   Return False
+												   End Try
+											   End Function)
+	End Function
 	Private Function SP_Date_Fichier(vFichier As String) As String
 
 		Try
