@@ -107,6 +107,7 @@ Partial Friend Class FBilan_Catégorie
     End Sub
 
     Private Sub U_ChangeTexte() Handles U_Joueurs.ChangeTexte, U_Catégorie.ChangeTexte
+        Call Me.SP_Affichage()
         Call Me.SP_Positionnement()
     End Sub
 

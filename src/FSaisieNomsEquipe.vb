@@ -216,7 +216,7 @@ Partial Class FSaisieNomsEquipe
         Dim vListeRow As ClsListeRow
 
         vSaison = U_Saison.Get_Enum(Of ESaison)()
-        vSite = U_Site.Get_Texte()
+        vSite = U_Site.Get_Texte(2)
 
         vSite1 = Nothing
         vListeSaison = Nothing

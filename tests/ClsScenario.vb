@@ -98,12 +98,13 @@ Friend Class ClsScénario
     End Sub
 
     ''' <summary>
-    ''' Clicks the button vTexte of the UButtons vNom, or the button vNom itself.
+    ''' Clicks the button or radio button vTexte of the UButtons or URadios vNom, or the button vNom
+    ''' itself.
     ''' </summary>
     Public Shared Sub SPC_Clic(vForm As Control, vNom As String, Optional vTexte As String = Nothing)
         Dim lBouton = SPC_Controle(Of Control)(vForm, vNom)
-        If vTexte IsNot Nothing Then lBouton = lBouton.Controls.OfType(Of Button).Single(Function(vBouton) vBouton.Text = vTexte)
-        DirectCast(lBouton, IButtonControl).PerformClick()
+        If vTexte IsNot Nothing Then lBouton = lBouton.Controls.OfType(Of ButtonBase).Single(Function(vBouton) vBouton.Text = vTexte)
+        If TypeOf lBouton Is RadioButton Then DirectCast(lBouton, RadioButton).PerformClick() Else DirectCast(lBouton, IButtonControl).PerformClick()
     End Sub
 
     ''' <summary>

@@ -37,14 +37,17 @@ Public Class TestsTravaux
     End Sub
 
     ''' <summary>
-    ''' A U11 gathering at Versailles with two teams of PLAISIR and one of ELANCOURT, sent to the
-    ''' registrations.
+    ''' A U11 gathering at Versailles with two teams of PLAISIR (real counts 4 and 2) and one of
+    ''' ELANCOURT, sent to the registrations.
     ''' </summary>
     Private Shared Function SP_Préparé(vScénario As ClsScénario) As ClsScénario
         Return SP_Travail(SP_Nouveau(vScénario, "versailles"), "Préparation").
             Etape(Of FSaisiePréparation)(Sub(vForm)
                                              SPC_Equipe(vForm, "PLAISIR", 5, 3)
                                              SPC_Equipe(vForm, "PLAISIR", 6, 0)
+                                             ClsScénario.SPC_Saisie(vForm, "U_Masculin_Réel", "4")
+                                             ClsScénario.SPC_Saisie(vForm, "U_Féminin_Réel", "2")
+                                             ClsScénario.SPC_Clic(vForm, "B_Valider_Réel")
                                              SPC_Equipe(vForm, "ELANCOURT", 0, 7)
                                              ClsScénario.SPC_Clic(vForm, "U_Fichier", "Transfert Inscriptions")
                                              ClsScénario.SPC_Clic(vForm, "B_Quitter")
@@ -227,8 +230,15 @@ Public Class TestsTravaux
 
     <Fact>
     Public Sub Nommer_Les_Equipes()
-        SP_Fin(SP_Travail(New ClsScénario, "Noms des équipes").
+        SP_Fin(SP_Travail(SP_Préparé(New ClsScénario), "Noms des équipes").
             Etape(Of FSaisieNomsEquipe)(Sub(vForm)
+                                            Dim lUtilisés = Function() {"U_NomsA", "U_NomsB", "U_NomsC"}.Sum(Function(vGrille) ClsScénario.SPC_Lignes(vForm, vGrille).FindAll(Function(vLigne) vLigne.EndsWith("|Oui")).Count)
+                                            Dim lVille = ClsScénario.SPC_Controle(Of UTexte)(vForm, "U_Ville")
+                                            Assert.Equal("VERSAILLES", lVille.Get_Texte)
+                                            Assert.Equal(3, lUtilisés())
+                                            ClsScénario.SPC_Choix(vForm, "U_Saison", "Hiver")
+                                            Assert.Equal(String.Empty, lVille.Get_Texte)
+                                            Assert.Equal(0, lUtilisés())
                                             ClsScénario.SPC_Cellule(vForm, "U_NomsA", 0)
                                             ClsScénario.SPC_Saisie(vForm, "U_Nom", "Castors Juniors")
                                             ClsScénario.SPC_Clic(vForm, "B_Modifier")
@@ -240,8 +250,12 @@ Public Class TestsTravaux
     Public Sub Bilan_Par_Catégorie()
         SP_Fin(SP_Travail(SP_Préparé(New ClsScénario), "Bilan par catégorie").
             Etape(Of FBilan_Catégorie)(Sub(vForm)
+                                           ClsScénario.SPC_Clic(vForm, "U_Joueurs", "Présents")
+                                           Assert.Contains("Total||4|2|6", ClsScénario.SPC_Lignes(vForm, "U_Equipes_U11").Last)
                                            ClsScénario.SPC_Clic(vForm, "U_Edition", "Fichier CSV")
-                                           Assert.Contains("PLAISIR;11;3;14", IO.File.ReadAllText(IO.Directory.GetFiles(Répertoire_Image, "*.csv").Single))
+                                           Assert.Contains("Total;4;2;6", IO.File.ReadAllText(IO.Directory.GetFiles(Répertoire_Image, "*.csv").Single))
+                                           ClsScénario.SPC_Clic(vForm, "U_Joueurs", "Préparation")
+                                           Assert.Contains("Total||11|10|21", ClsScénario.SPC_Lignes(vForm, "U_Equipes_U11").Last)
                                            ClsScénario.SPC_Clic(vForm, "B_Quitter")
                                        End Sub)).Joue()
     End Sub
