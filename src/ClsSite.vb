@@ -308,7 +308,7 @@ Friend Class ClsSite
         ' Slots 0-2 hold masculine, mixed and feminine teams for inscription or level 0, with 4-6
         ' and 8-10 for levels 1 and 2. Slot 12 holds teams or group, 14-16 registered players and
         ' 18-20 present players. Slots 3, 7, 11, 13 and 17 are spacer columns.
-        Dim Compte(21) As Integer
+        Dim Compte(20) As Integer
 
         Dim pb As Integer
         Dim Nb_Row As Integer
@@ -587,7 +587,7 @@ Friend Class ClsSite
 
         Dim ModeU7 As Boolean
         Dim Inscription As Boolean
-        Dim Compte(21) As Integer
+        Dim Compte(20) As Integer
 
         ModeU7 = (CChoix.ACatégorie = ECatégorie.U7)
         Inscription = (vFenêtre = EFenêtre.Inscription)

@@ -226,7 +226,8 @@ Partial Friend Class FBilan_Général
         For Each lBilanListe As ClsBilanListe In vListe
 
             ' Rows come back in display order: one title row, then five rows per block. lJ = 5
-            ' marks the end of a block, and lI numbers the blocks, with 4 labelled Total.
+            ' marks the end of a block, and lI numbers the blocks, with 4 labelled Total. Past its
+            ' title lI is one ahead, so the rows of that Total block (lI = 5) are seasons.
             If lI = 0 OrElse lJ = 5 Then
                 If lI = 0 Then
                     lImprimePage.AddSéparateur()
@@ -240,7 +241,7 @@ Partial Friend Class FBilan_Général
             Else
                 ' One label cell plus five cells per ClsBilan: a blank spacer and four figures.
                 ligneFout = lImprimePage.NewLigne(1 + (lBilanListe.Count * 5))
-                ligneFout.Add(If(lJ = 4, "Total", CType(lJ, EConférence).ToString), If(lJ = 4, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
+                ligneFout.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)), If(lJ = 4, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
                 For Each lBilan As ClsBilan In lBilanListe
                     ligneFout.Add(SNULL)
                     ligneFout.Add(lBilan.AMasculin)
@@ -318,7 +319,7 @@ Partial Friend Class FBilan_Général
                 lJ = 0
             Else
                 lTable = New ClsTable(17)
-                lTable.Add(If(lJ = 4, "Total", CType(lJ, EConférence).ToString))
+                lTable.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)))
                 For Each lBilan As ClsBilan In lBilanListe
                     lTable.Add(lBilan.AMasculin)
                     lTable.Add(lBilan.AFéminin)

@@ -340,7 +340,7 @@ Friend Class FProjection
                         If vSelected = 0 Then
                             vSelected = 1
                         Else
-                            vFirst = Math.Min(.Rows.Count - 10, vFirst + 1)
+                            vFirst = Math.Max(0, Math.Min(.Rows.Count - 10, vFirst + 1))
                             vSelected = vFirst + 1
                         End If
                     End If

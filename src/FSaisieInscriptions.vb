@@ -102,7 +102,9 @@ Friend Class FSaisieInscriptions
         '
         Call SP_Grille_Initialisation()
         ' SP_Grille_Initialisation above builds the grids and hall tabs that every display call
-        ' below depends on. A stored -1 (no tab) falls back to the first hall.
+        ' below depends on, and SP_Affichage_Salle shows the tabs, so that the stored hall can be
+        ' chosen. A stored -1 (no tab) falls back to the first hall.
+        Call SP_Affichage_Salle()
         G_Salle.SelectedIndex = Math.Max(0, CChoix.AIndexSalle)
         Call SP_Affichage_Equipe()
         Call SP_Affichage_Club()

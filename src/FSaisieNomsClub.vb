@@ -253,9 +253,9 @@ Friend Class FSaisieNomsClub
   Private Function SP_Imprime_Liste_Entête(vNombre As Integer, vTitre As String, ByRef vPage As Boolean) As ClsImprimePage
     SP_Imprime_Liste_Entête = New ClsImprimePage(7 + vNombre)
     SP_Imprime_Liste_Entête.AddTitre(vTitre, vPage, 1)
-    With SP_Imprime_Liste_Entête.NewLigne(12)
-      ' Four repeats of three cells match the twelve cells of the line.
-      For WIndex As Integer = 0 To 3
+    With SP_Imprime_Liste_Entête.NewLigne(6)
+      ' Two repeats of three cells match the two columns of names of the data lines.
+      For WIndex As Integer = 0 To 1
         .Add(SNULL) : .Add("Abrégé") : .Add("Ville")
       Next WIndex
     End With

@@ -59,7 +59,7 @@ Friend Class FSaisiePréparation
             .Set_MinMax(New Date(VYear, 7, 1), New Date(VYear + 1, 6, 30))
         End With
         U_Catégorie.Texte_Initialisation = CChoix.ACatégorie.ToString
-        U_Site.Texte_Initialisation = CChoix.ANomVille
+        U_Site.Texte_Initialisation = ANomVille
 
         With U_Abrégé
             .Set_Org_Texte(ADimension, Nothing) = String.Empty

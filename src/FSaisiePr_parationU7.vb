@@ -61,7 +61,7 @@ Friend Class FSaisiePréparationU7
     U_Date(New Date(2000, 1, 1), New Date(2099, 12, 31), Date.MinValue) = ANomDate
     U_Date.Set_MinMax(New Date(lAnnée, 7, 1), New Date(lAnnée + 1, 6, 30))
     U_Catégorie.Texte_Initialisation = CChoix.ACatégorie.ToString
-    U_Site.Texte_Initialisation = CChoix.ANomVille
+    U_Site.Texte_Initialisation = ANomVille
     U_Abrégé(ADimension, Nothing) = String.Empty
 
     ' Nothing is selected at load, so both entry frames stay disabled until a grid row is chosen.

@@ -560,7 +560,7 @@ Module ModEnumération
             Add(EFonts.Font17, New ClsImprimeFont(17, 28))
             Add(EFonts.Font18, New ClsImprimeFont(18, 32))
             Add(EFonts.Font18B, New ClsImprimeFont(18, 32, FontStyle.Bold))
-            Add(EFonts.Font20I, New ClsImprimeFont(20, 32))
+            Add(EFonts.Font20I, New ClsImprimeFont(20, 32, FontStyle.Italic))
             Add(EFonts.Font24, New ClsImprimeFont(24, 44))
             Add(EFonts.Font24B, New ClsImprimeFont(24, 44, FontStyle.Bold))
             Add(EFonts.Font28, New ClsImprimeFont(27.75, 49))

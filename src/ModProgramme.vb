@@ -39,7 +39,7 @@ Module ModProgramme
 				End With
 				CCVersion = " (Version " & lVersion & ")"
 				CLVersion = "(Version " & lVersion & SP_Date_Fichier(Répertoire_Path & My.Application.Info.AssemblyName & ".exe") & ")"
-				CChangement = CFichier_Ini.Lecture_Ligne("PARAMETRES", "VERSION", String.Empty) <> CLVersion
+				CChangement = CFichier_Ini.Lecture_Ligne("PARAMETRES", "VERSION", String.Empty) <> lVersion
 				' Default bounds are "160¹5¹1216¹824", taken from CTaille_Feuille.
 				CFormBounds = New ClsFormBounds(CFichier_Ini.Lecture_Ligne("PARAMETRES", "BOUNDS", "160¹5¹" & CTaille_Feuille.Width & "¹" & CTaille_Feuille.Height))
 				' Only "1" maps to 1; any other stored value, including a corrupt one, maps to 0.

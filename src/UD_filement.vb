@@ -98,6 +98,7 @@ Partial Friend Class UDéfilement
     '***************************************************************************
     Private Sub Me_FontChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.FontChanged
         AFont = Font
+        SP_Init_Width()
     End Sub
 
     '***************************************************************************
@@ -191,6 +192,8 @@ Partial Friend Class UDéfilement
     '***************************************************************************
     Public Sub Clear()
         ATexte = String.Empty
+        SP_Init_Width()
+        Invalidate()
     End Sub
 
     '***************************************************************************
@@ -282,6 +285,7 @@ Partial Friend Class UDéfilement
             ' between repeats. A layout width of 0 means the text is measured without wrapping. A
             ' temporary Label supplies a Graphics outside of painting.
             ARectangle.Width = Convert.ToInt32(Math.Ceiling(vGraphics.MeasureString(ATexte & "----------", AFont, 0, AFormat).Width))
+            vGraphics.Dispose()
             .Dispose()
         End With
     End Sub

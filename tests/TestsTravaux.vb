@@ -76,7 +76,10 @@ Public Class TestsTravaux
         Next
         Assert.Contains("[EQUIPES Ouest²1²U11]", IO.File.ReadAllText(IO.Path.Combine(lScénario.ADossier, "LantaVo Saison Automne.par")))
 
-        SP_Fin(New ClsScénario(lScénario.ADossier), Sub() Assert.Equal(2, CChoix(1)("PLAISIR").Count)).Joue()
+        SP_Fin(New ClsScénario(lScénario.ADossier), Sub()
+                                                        Assert.Equal(2, CChoix(1)("PLAISIR").Count)
+                                                        Assert.False(CChangement)
+                                                    End Sub).Joue()
         Assert.True(IO.File.Exists(IO.Path.Combine(lScénario.ADossier, "LantaVo.sav")))
     End Sub
 
@@ -148,7 +151,7 @@ Public Class TestsTravaux
                                              ClsScénario.SPC_Clic(vForm, "B_Valider_Réel")
                                              ClsScénario.SPC_Clic(vForm, "U_Fichier", "Sauvegarde Fichier")
                                              ClsScénario.SPC_Clic(vForm, "U_Edition", "Fichier CSV")
-                                             Assert.Contains("Total;0;0;0;0;1;0;0;0;0;1;5;3;8;4;2;6", SP_CSV("Préparation"))
+                                             Assert.Contains("Total;0;0;0;0;1;0;0;0;0;1;5;3;8;4;2;6" & SCRLF, SP_CSV("Préparation"))
                                              ClsScénario.SPC_Clic(vForm, "B_Quitter")
                                          End Sub))
         lScénario.Joue()
@@ -177,7 +180,7 @@ Public Class TestsTravaux
 
     <Fact>
     Public Sub Inscrire_Et_Répartir()
-        SP_Fin(SP_Travail(SP_Préparé(New ClsScénario), "Inscriptions").
+        SP_Fin(SP_Travail(SP_Travail(SP_Préparé(New ClsScénario), "Inscriptions").
             Etape(Of FSaisieInscriptions)(Sub(vForm)
                                               Dim lSalle = CChoix.ASalles(ESalle._1)
                                               Assert.Equal(3, lSalle.AAffichages.Where(Function(vEquipe) vEquipe.AMasculin + vEquipe.AFéminin <> 0).Count)
@@ -185,6 +188,12 @@ Public Class TestsTravaux
                                               ClsScénario.SPC_Clic(vForm, "U_Edition", "Sauvegarde Fichier")
                                               ClsScénario.SPC_Clic(vForm, "U_Edition", "Fichier CSV")
                                               Assert.Contains("PLAISIR;", SP_CSV("Clubs"))
+                                              ClsScénario.SPC_Choix(vForm, "U_NbSalle", "2")
+                                              ClsScénario.SPC_Controle(Of TabControl)(vForm, "G_Salle").SelectedIndex = 1
+                                              ClsScénario.SPC_Clic(vForm, "B_Quitter")
+                                          End Sub), "Inscriptions").
+            Etape(Of FSaisieInscriptions)(Sub(vForm)
+                                              Assert.Equal(1, ClsScénario.SPC_Controle(Of TabControl)(vForm, "G_Salle").SelectedIndex)
                                               ClsScénario.SPC_Clic(vForm, "B_Quitter")
                                           End Sub)).Joue()
     End Sub
@@ -265,7 +274,9 @@ Public Class TestsTravaux
         SP_Fin(SP_Travail(SP_Préparé(New ClsScénario), "Bilan général").
             Etape(Of FBilan_Général)(Sub(vForm)
                                          ClsScénario.SPC_Clic(vForm, "U_Edition", "Fichier CSV")
-                                         Assert.Contains("Ouest;11;10;21;2", IO.File.ReadAllText(IO.Directory.GetFiles(Répertoire_Image, "*.csv").Single))
+                                         Dim lCSV = IO.File.ReadAllText(IO.Directory.GetFiles(Répertoire_Image, "*.csv").Single)
+                                         Assert.Contains("Ouest;11;10;21;2", lCSV)
+                                         Assert.Contains("Automne;11;10;21;2", lCSV)
                                          ClsScénario.SPC_Clic(vForm, "B_Quitter")
                                      End Sub)).Joue()
     End Sub
