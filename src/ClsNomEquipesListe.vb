@@ -1,5 +1,3 @@
-Imports AppExtension
-
 Friend Class ClsNomEquipesListe
 	Inherits List(Of ClsNomEquipe)
 

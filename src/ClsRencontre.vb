@@ -1,5 +1,3 @@
-Imports AppExtension
-
 ''' <summary>
 ''' Each item is a pairing of two 1-based ranks within a pool.
 ''' </summary>

@@ -1,2 +1,0 @@
-Namespace AppExtension
-End Namespace
