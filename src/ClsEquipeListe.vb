@@ -181,55 +181,55 @@ Class ClsEquipeListe
 
     Public Function Affichage_Equipes(ByVal vSélecté As ClsListeEquipeClub) As ClsListeRow
         ' For U7 the per-level columns 0 to 11 are hidden.
-        Dim Masculin As Boolean = CChoix.ACatégorie = ECatégorie.U7
+        Dim ModeU7 As Boolean = CChoix.ACatégorie = ECatégorie.U7
         Dim AvecNomEquipe As Boolean = AFenêtre = EFenêtre.Inscription
 
 
         Dim Total(20) As Integer
-        Dim Equipe(Total.Length - 1) As Integer
+        Dim Compte(Total.Length - 1) As Integer
         ' A placeholder row for adding a club comes first. It has no teams, so it adds nothing to
         ' the totals.
         Dim ListeEquipesClub As New List(Of ClsListeEquipeClub) From {New ClsListeEquipeClub(AFenêtre, CAJOUTER)}
         ListeEquipesClub.AddRange(Values)
         Dim Liste As New ClsListeRow(ListeEquipesClub.Count + 1)
         For Each EquipeClub As ClsListeEquipeClub In ListeEquipesClub
-            Array.Clear(Equipe, 0, Equipe.Length)
-            For Each Equip As ClsEquipe In EquipeClub
+            Array.Clear(Compte, 0, Compte.Length)
+            For Each Equipe As ClsEquipe In EquipeClub
                 ' Outside the registration window each level gets four columns: male-only, mixed,
                 ' other, then a spacer at 3, 7 or 11. Level 1 fills 4 to 6, and ANiveau must stay
                 ' within 0 to 2 to keep off column 12. With team names shown, every team counts in
                 ' columns 0 to 2.
-                Dim NumNiveau As Integer = If(AvecNomEquipe, 0, CInt(Equip.ANiveau) * 4)
+                Dim NumNiveau As Integer = If(AvecNomEquipe, 0, CInt(Equipe.ANiveau) * 4)
                 ' Mixed needs both counts non-zero. A team with no players at all falls into the
                 ' third column with the female-only teams.
-                If Not Equip.AMasculin = 0 AndAlso Not Equip.AFéminin = 0 Then
-                    Equipe(NumNiveau + 1) += 1
-                ElseIf Not Equip.AMasculin = 0 Then
-                    Equipe(NumNiveau + 0) += 1
+                If Not Equipe.AMasculin = 0 AndAlso Not Equipe.AFéminin = 0 Then
+                    Compte(NumNiveau + 1) += 1
+                ElseIf Not Equipe.AMasculin = 0 Then
+                    Compte(NumNiveau + 0) += 1
                 Else
-                    Equipe(NumNiveau + 2) += 1
+                    Compte(NumNiveau + 2) += 1
                 End If
 
                 If CChoix.ACatégorie = ECatégorie.U7 Then
                     ' For U7 this column holds the group of the last team read, not a sum.
-                    Equipe(12) = Equip.AGroupe
+                    Compte(12) = Equipe.AGroupe
                 Else
-                    Equipe(12) += 1
+                    Compte(12) += 1
                 End If
 
-                Equipe(14) += Equip.AMasculin
-                Equipe(15) += Equip.AFéminin
-                Equipe(16) += Equip.AMasculin + Equip.AFéminin
+                Compte(14) += Equipe.AMasculin
+                Compte(15) += Equipe.AFéminin
+                Compte(16) += Equipe.AMasculin + Equipe.AFéminin
             Next
             ' Columns 18 to 20 hold the club's declared real counts, which are compared below with
             ' the registered counts in 14 to 16.
-            Equipe(18) += EquipeClub.ARéelMasculin
-            Equipe(19) += EquipeClub.ARéelFéminin
-            Equipe(20) += EquipeClub.ARéelMasculin + EquipeClub.ARéelFéminin
+            Compte(18) += EquipeClub.ARéelMasculin
+            Compte(19) += EquipeClub.ARéelFéminin
+            Compte(20) += EquipeClub.ARéelMasculin + EquipeClub.ARéelFéminin
 
             'Addition total du club
             For cpt As Integer = 0 To Total.Length - 1
-                Total(cpt) += Equipe(cpt)
+                Total(cpt) += Compte(cpt)
             Next cpt
             Dim Centre As DataGridViewContentAlignment
             Dim Couleur As KnownColor
@@ -248,23 +248,23 @@ Class ClsEquipeListe
                 End If
             End If
 
-            With Liste.AddNewRow(Equipe.Length + 2, EquipeClub, EquipeClub Is vSélecté)
+            With Liste.AddNewRow(Compte.Length + 2, EquipeClub, EquipeClub Is vSélecté)
                 .Add(EquipeClub.AClub, KnownColor.Transparent, Centre)
                 .Add(0)
 
-                For cpt As Integer = 0 To Equipe.Length - 1
+                For cpt As Integer = 0 To Compte.Length - 1
                     Select Case cpt
                         Case 0, 1, 2
-                            If Masculin Then Continue For
-                            .Add(Equipe(cpt))
+                            If ModeU7 Then Continue For
+                            .Add(Compte(cpt))
                         Case 3, 7, 11
-                            If AvecNomEquipe OrElse Masculin Then Continue For
+                            If AvecNomEquipe OrElse ModeU7 Then Continue For
                             .Add(0)
                         Case 4, 5, 6, 8, 9, 10
-                            If AvecNomEquipe OrElse Masculin Then Continue For
-                            .Add(Equipe(cpt))
+                            If AvecNomEquipe OrElse ModeU7 Then Continue For
+                            .Add(Compte(cpt))
                         Case 12
-                            .Add(Equipe(cpt), Couleur)
+                            .Add(Compte(cpt), Couleur)
                         Case 13
                             .Add(0)
                         Case 17
@@ -272,9 +272,9 @@ Class ClsEquipeListe
                             .Add(0)
                         Case 18, 19, 20
                             If AvecNomEquipe Then Continue For
-                            .Add(Equipe(cpt))
+                            .Add(Compte(cpt))
                         Case Else
-                            .Add(Equipe(cpt))
+                            .Add(Compte(cpt))
                     End Select
                 Next cpt
                 If Not AvecNomEquipe Then
@@ -283,7 +283,7 @@ Class ClsEquipeListe
                     For cpt As Integer = 0 To 2
                         ' Real minus registered: 8 real boys against 10 registered gives -2, shown
                         ' pink. A surplus is shown green.
-                        Dim Value As Integer = Equipe(cpt + 18) - Equipe(cpt + 14)
+                        Dim Value As Integer = Compte(cpt + 18) - Compte(cpt + 14)
                         Select Case Value
                             Case < 0
                                 Couleur = KnownColor.LightPink
@@ -306,13 +306,13 @@ Class ClsEquipeListe
             For cpt As Integer = 0 To Total.Length - 1
                 Select Case cpt
                     Case 0, 1, 2
-                        If Masculin Then Continue For
+                        If ModeU7 Then Continue For
                         .Add(Total(cpt), KnownColor.Control)
                     Case 3, 7, 11
-                        If AvecNomEquipe OrElse Masculin Then Continue For
+                        If AvecNomEquipe OrElse ModeU7 Then Continue For
                         .Add(0)
                     Case 4, 5, 6, 8, 9, 10
-                        If AvecNomEquipe OrElse Masculin Then Continue For
+                        If AvecNomEquipe OrElse ModeU7 Then Continue For
                         .Add(Total(cpt), KnownColor.Control)
                     Case 13
                         .Add(0)
@@ -386,7 +386,7 @@ Class ClsListeEquipeClub
 
 
         Dim NomEquipe As String
-        Dim Masculin As String
+        Dim Niveau As String
         Dim Compteur As Integer
         Dim ReçoitRencontre As Integer
         Dim ExterieurCouleur As KnownColor
@@ -398,21 +398,21 @@ Class ClsListeEquipeClub
             If Compteur = 0 Then
                 If String.IsNullOrEmpty(Me.AClub) Then
                     EquipeLigne = Nothing
-                    Masculin = String.Empty
+                    Niveau = String.Empty
                     NomEquipe = String.Empty
                     ReçoitRencontre = 0
                     ExterieurCouleur = KnownColor.Transparent
                 Else
                     EquipeLigne = Equipe
                     NomEquipe = If(AvecNomEquipe, CAJOUTER, String.Empty)
-                    Masculin = If(AvecNomEquipe, String.Empty, CAJOUTER)
+                    Niveau = If(AvecNomEquipe, String.Empty, CAJOUTER)
                     ReçoitRencontre = 0
                     ExterieurCouleur = KnownColor.Transparent
                     If vSélecté Is Nothing Then vSélecté = Equipe
                 End If
             Else
                 EquipeLigne = Equipe
-                Masculin = CENiveau.EString(Equipe.ANiveau)
+                Niveau = CENiveau.EString(Equipe.ANiveau)
                 NomEquipe = If(AvecNomEquipe, CNomEquipes.NomEquipe(Equipe.AIndexNom), String.Empty)
                 ReçoitRencontre = If(AvecNomEquipe, Equipe.ASalle, 0)
                 If AvecNomEquipe Then
@@ -431,7 +431,7 @@ Class ClsListeEquipeClub
             With Liste.AddNewRow(10, EquipeLigne, Equipe Is vSélecté)
                 .Add(Compteur)
                 If AvecNomEquipe Then .Add(NomEquipe, KnownColor.Transparent, DataGridViewContentAlignment.MiddleLeft)
-                .Add(Equipe.ANiveau, Masculin)
+                .Add(Equipe.ANiveau, Niveau)
                 .Add(0)
                 .Add(Equipe.AMasculin)
                 .Add(Equipe.AFéminin)

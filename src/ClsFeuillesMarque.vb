@@ -50,45 +50,45 @@ Class ClsFeuillesMarque
 
     Private Sub SP_Feuille()
         Dim Pos As Rectangle
-        Dim Largeur As Integer
+        Dim Hauteur As Integer
         Pos = New Rectangle(APoint.X + SP_MM(5), APoint.Y + SP_MM(5), SP_MM(185), CEFonts.FontHeight(EFonts.Font12) + 2)
 
         SP_Terrain(Pos)
 
         ' The height left under the header, less three 5 mm gaps and a 10 mm bottom margin, is
         ' split evenly among the three match blocks.
-        Largeur = (ModImprime.APageSize.Height - Pos.Y Mod (ModImprime.APageSize.Height + 3) - Pos.Height - 3 * SP_MM(5) - SP_MM(10)) \ 3
-        For cpt6 As Integer = 0 To 2
+        Hauteur = (ModImprime.APageSize.Height - Pos.Y Mod (ModImprime.APageSize.Height + 3) - Pos.Height - 3 * SP_MM(5) - SP_MM(10)) \ 3
+        For cpt As Integer = 0 To 2
             Pos.Y += Pos.Height + SP_MM(5)
-            Pos.Height = Largeur
+            Pos.Height = Hauteur
             SP_Rencontre(Pos)
-        Next cpt6
+        Next cpt
     End Sub
 
     Private Sub SP_Terrain(vRectangle As Rectangle)
         Const CSalle As String = "Salle :"
         Const CTerrain As String = "Terrain :"
 
-        Dim Dim1 As Rectangle = vRectangle
-        Dim1.X = Dim1.X + SP_MM(5)
-        Dim1.Width = SP_MM(15)
-        SP_Dessin(CSalle, Dim1, CFormatGauche, False)
+        Dim Cadre As Rectangle = vRectangle
+        Cadre.X = Cadre.X + SP_MM(5)
+        Cadre.Width = SP_MM(15)
+        SP_Dessin(CSalle, Cadre, CFormatGauche, False)
 
         For cpt As Integer = 0 To 3
-            Dim1.X += Dim1.Width
+            Cadre.X += Cadre.Width
             ' Width equals height, so each box is square.
-            Dim1.Width = Dim1.Height
-            SP_Dessin((cpt + 1).ToString, Dim1, CFormatCenter, True)
+            Cadre.Width = Cadre.Height
+            SP_Dessin((cpt + 1).ToString, Cadre, CFormatCenter, True)
         Next cpt
 
-        Dim1.X += Dim1.Width + SP_MM(5)
-        Dim1.Width = SP_MM(22)
-        SP_Dessin(CTerrain & "  ", Dim1, CFormatCenter, False)
+        Cadre.X += Cadre.Width + SP_MM(5)
+        Cadre.Width = SP_MM(22)
+        SP_Dessin(CTerrain & "  ", Cadre, CFormatCenter, False)
 
         For cpt As Integer = 0 To 9
-            Dim1.X += Dim1.Width
-            Dim1.Width = Dim1.Height
-            SP_Dessin(SPC_CaractèrePlus(cpt), Dim1, CFormatCenter, True)
+            Cadre.X += Cadre.Width
+            Cadre.Width = Cadre.Height
+            SP_Dessin(SPC_CaractèrePlus(cpt), Cadre, CFormatCenter, True)
         Next cpt
     End Sub
 
@@ -96,74 +96,74 @@ Class ClsFeuillesMarque
 
         SP_Dessin(String.Empty, vRectangle, CFormatGauche, True)
 
-        Dim Dim1 As Rectangle = vRectangle
+        Dim Cadre As Rectangle = vRectangle
         Dim Hauteur As Integer = CEFonts.FontHeight(EFonts.Font12) + 2
         ' Six equal gaps share whatever nine text lines leave of the block. The block must be
         ' taller than nine lines for the gaps to be positive.
-        Dim Largeur As Integer = (vRectangle.Height - 9 * Hauteur) \ 6
-        Dim1.X += SP_MM(5)
-        Dim1.Y += Largeur
-        Dim1.Width -= SP_MM(5) + Largeur
-        Dim1.Height = Hauteur
-        SP_Rencontre_Titre(Dim1)
-        Dim1.Y += Dim1.Height + Largeur
-        SP_Rencontre_Marque(Dim1, 0)
+        Dim Ecart As Integer = (vRectangle.Height - 9 * Hauteur) \ 6
+        Cadre.X += SP_MM(5)
+        Cadre.Y += Ecart
+        Cadre.Width -= SP_MM(5) + Ecart
+        Cadre.Height = Hauteur
+        SP_Rencontre_Titre(Cadre)
+        Cadre.Y += Cadre.Height + Ecart
+        SP_Rencontre_Marque(Cadre, 0)
         ' Moves down past the first team's name, colour line and two-row score grid, four lines
         ' and two gaps in all.
-        Dim1.Y += 2 * Largeur + 4 * Dim1.Height
-        SP_Rencontre_Marque(Dim1, 1)
+        Cadre.Y += 2 * Ecart + 4 * Cadre.Height
+        SP_Rencontre_Marque(Cadre, 1)
     End Sub
 
     Private Sub SP_Rencontre_Titre(vRectangle As Rectangle)
         Const CMatch As String = "Match N°"
         Const CResultat As String = "Résultat"
-        Dim Dim1 As Rectangle = vRectangle
-        Dim1.Width = SP_MM(22)
-        SP_Dessin(CMatch, Dim1, CFormatGauche, False)
+        Dim Cadre As Rectangle = vRectangle
+        Cadre.Width = SP_MM(22)
+        SP_Dessin(CMatch, Cadre, CFormatGauche, False)
 
         ' Lands on the same x as the result box in SP_Rencontre_Marque: 22 mm plus 12 + 3 cells,
         ' each of line height + 6.
-        Dim1.X += Dim1.Width + 15 * (Dim1.Height + 6)
-        SP_Dessin(CResultat, Dim1, CFormatCenter, False)
+        Cadre.X += Cadre.Width + 15 * (Cadre.Height + 6)
+        SP_Dessin(CResultat, Cadre, CFormatCenter, False)
     End Sub
 
     Private Sub SP_Rencontre_Marque(vRectangle As Rectangle, vIndex As Integer)
         Dim Largeur As Integer
-        Dim Dim1 As Rectangle = vRectangle
-        Dim Dim3 As Rectangle
-        Largeur = Dim1.Height
-        Dim1.Width = SP_MM(22)
-        SP_Dessin(String.Format("Equipe {0} :", vIndex + 1), Dim1, CFormatGauche, False)
+        Dim Cadre As Rectangle = vRectangle
+        Dim Libellé As Rectangle
+        Largeur = Cadre.Height
+        Cadre.Width = SP_MM(22)
+        SP_Dessin(String.Format("Equipe {0} :", vIndex + 1), Cadre, CFormatGauche, False)
 
-        Dim3 = Dim1
-        Dim3.Y += Largeur
-        SP_Dessin("Couleur :", Dim3, CFormatGauche, False)
+        Libellé = Cadre
+        Libellé.Y += Largeur
+        SP_Dessin("Couleur :", Libellé, CFormatGauche, False)
 
-        Dim1.X += Dim1.Width
-        Dim1.Width = 12 * (Largeur + 6)
-        Dim1.Height = 2 * Largeur
-        SP_Dessin(String.Empty, Dim1, CFormatGauche, True)
+        Cadre.X += Cadre.Width
+        Cadre.Width = 12 * (Largeur + 6)
+        Cadre.Height = 2 * Largeur
+        SP_Dessin(String.Empty, Cadre, CFormatGauche, True)
 
-        Dim1.X += Dim1.Width + 3 * (Largeur + 6)
-        Dim1.Width = 3 * (Largeur + 6)
-        SP_Dessin(String.Empty, Dim1, CFormatGauche, True)
+        Cadre.X += Cadre.Width + 3 * (Largeur + 6)
+        Cadre.Width = 3 * (Largeur + 6)
+        SP_Dessin(String.Empty, Cadre, CFormatGauche, True)
 
-        Dim1 = Dim3
-        Dim3.Y += Dim3.Height + SP_MM(5)
-        Dim3.Height = 2 * Largeur
-        SP_Dessin("Score " & SPC_CaractèrePlus(vIndex), Dim3, CFormatCenter, True)
+        Cadre = Libellé
+        Libellé.Y += Libellé.Height + SP_MM(5)
+        Libellé.Height = 2 * Largeur
+        SP_Dessin("Score " & SPC_CaractèrePlus(vIndex), Libellé, CFormatCenter, True)
 
-        Dim1.X = Dim3.X + Dim3.Width
-        Dim1.Y = Dim3.Y
-        Dim1.Width = Largeur + 6
+        Cadre.X = Libellé.X + Libellé.Width
+        Cadre.Y = Libellé.Y
+        Cadre.Width = Largeur + 6
         For cpt As Integer = 0 To 1
             For cpt2 As Integer = 0 To 19
                 ' Two rows of 20 boxes, numbered 1 to 40.
-                SP_Dessin(SPC_FormatInteger(cpt * 20 + cpt2 + 1), Dim1, CFormatCenter, True)
-                Dim1.X += Dim1.Width
+                SP_Dessin(SPC_FormatInteger(cpt * 20 + cpt2 + 1), Cadre, CFormatCenter, True)
+                Cadre.X += Cadre.Width
             Next cpt2
-            Dim1.X = Dim3.X + Dim3.Width
-            Dim1.Y += Dim1.Height
+            Cadre.X = Libellé.X + Libellé.Width
+            Cadre.Y += Cadre.Height
         Next cpt
     End Sub
 

@@ -254,24 +254,24 @@ Friend Class ClsSite
         Next
 
         With Me(EFenêtre.Inscription)
-            For Each equipe1 As ClsListeEquipeClub In .Values
-                For Each equipe2 As ClsEquipe In equipe1
+            For Each Club As ClsListeEquipeClub In .Values
+                For Each Equipe As ClsEquipe In Club
 
                     ' Nonzero test. Teams without a name wait for the second pass.
-                    If equipe2.AIndexNom Then
+                    If Equipe.AIndexNom Then
 
                         ' Grows the shared list with placeholder names so the index exists, e.g.
                         ' AIndexNom 5 with 3 names adds names 4 and 5. & binds looser than +, so
                         ' the number is computed before the concatenation.
-                        While CNomEquipes.Count < equipe2.AIndexNom
+                        While CNomEquipes.Count < Equipe.AIndexNom
                             CNomEquipes.Add(New ClsNomEquipe(CNomInconnus & CNomEquipes.Count + 1, CNomEquipes.Count + 1))
                         End While
 
-                        With CNomEquipes(equipe2.AIndexNom - 1)
+                        With CNomEquipes(Equipe.AIndexNom - 1)
                             ' A later team holding the same name loses it and gets a new one in
                             ' the second pass. The first team met keeps it.
                             If .AUtilisé Then
-                                equipe2.AIndexNom = 0
+                                Equipe.AIndexNom = 0
                             Else
                                 .AUtilisé = True
                             End If
@@ -279,20 +279,20 @@ Friend Class ClsSite
 
                     End If
 
-                Next equipe2
-            Next equipe1
+                Next Equipe
+            Next Club
 
             ' Runs only after every kept name is marked, so Libre cannot hand out a name a later
             ' team already holds.
-            For Each equipe1 As ClsListeEquipeClub In .Values
-                For Each equipe2 As ClsEquipe In equipe1
+            For Each Club As ClsListeEquipeClub In .Values
+                For Each Equipe As ClsEquipe In Club
 
                     ' ARang is used as a 1-based index like AIndexNom.
-                    If equipe2.AIndexNom = 0 Then equipe2.AIndexNom = CNomEquipes.Libre.ARang
-                    CNomEquipes(equipe2.AIndexNom - 1).AUtilisé = True
+                    If Equipe.AIndexNom = 0 Then Equipe.AIndexNom = CNomEquipes.Libre.ARang
+                    CNomEquipes(Equipe.AIndexNom - 1).AUtilisé = True
 
-                Next equipe2
-            Next equipe1
+                Next Equipe
+            Next Club
         End With
 
     End Sub

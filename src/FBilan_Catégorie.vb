@@ -351,7 +351,7 @@ Partial Friend Class FBilan_Catégorie
         Dim ACartouche As String, AImprimeCahier As ClsImprimeCahier
         Dim ATitre As String
         Dim ListeImprimePosition As List(Of ClsImprimePosition)
-        Dim ANombrePages As Integer
+        Dim ANombreLignes As Integer
 
         ' True gives 39 and 41 lines per page with layout 84. False gives 45 and 45 lines with
         ' layout 104.
@@ -369,13 +369,13 @@ Partial Friend Class FBilan_Catégorie
 
         ListeImprimePosition = New List(Of ClsImprimePosition) From {New ClsImprimePosition(New Double() {5, 200})}
         ' This is the row count of vListe, used to find the last row.
-        ANombrePages = vListe.Count
+        ANombreLignes = vListe.Count
         AListeImprimeFeuille = New List(Of ClsImprimeFeuille)(AListeCalcul.Count)
         For Each ACalcul In AListeCalcul
 
             AEspace = False
 
-            AImprimeFeuille = New ClsImprimeFeuille(SPC_Nombre_Page(ANombrePages, AMaxLignes))
+            AImprimeFeuille = New ClsImprimeFeuille(SPC_Nombre_Page(ANombreLignes, AMaxLignes))
             Call AListeImprimeFeuille.Add(AImprimeFeuille)
 
             ACount = ACalcul.Count
@@ -411,7 +411,7 @@ Partial Friend Class FBilan_Catégorie
                     End If
 
                     ' The last row of vListe gets a separator without an index.
-                    If ANb < ANombrePages - 1 Then AImprimePage.AddSéparateur(AIndex2) Else AImprimePage.AddSéparateur()
+                    If ANb < ANombreLignes - 1 Then AImprimePage.AddSéparateur(AIndex2) Else AImprimePage.AddSéparateur()
                     AImprimeLigne = AImprimePage.NewLigne(ADouble.Count)
                     AImprimeLigne.Add(ARésultat.AClub, StringAlignment.Near, ModEnumération.ECadre.Tout)
 

@@ -178,26 +178,26 @@ Partial Friend Class FBilan_Général
             lRow = lListeRows.AddNewRow(1, New ClsBilanListe(0))
             lRow.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString))
             For lJ = 0 To lListe(lI).Count - 1
-                Dim lBilanListeFout = lListe(lI)(lJ)
+                Dim lBilanListe = lListe(lI)(lJ)
                 Dim lAlignement As DataGridViewContentAlignment
                 Dim lBackColor As KnownColor
-                Dim lTerrain As String
+                Dim lLibellé As String
                 ' Index 4 is treated as the total slot, both for conférences and for seasons in
                 ' the overall block.
                 If lJ = 4 Then
                     lAlignement = DataGridViewContentAlignment.BottomCenter
                     lBackColor = KnownColor.Control
-                    lTerrain = "Total"
+                    lLibellé = "Total"
                 Else
                     lAlignement = DataGridViewContentAlignment.BottomLeft
                     lBackColor = KnownColor.Transparent
-                    lTerrain = If(lI = 4, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)
+                    lLibellé = If(lI = 4, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)
                 End If
                 ' 21 cells: the label, then for each ClsBilan a spacer 0 and four figures. The
                 ' ClsBilanListe tag is what Row_Liste hands back for export.
-                lRow = lListeRows.AddNewRow(17 + 4, lBilanListeFout)
-                lRow.Add(lTerrain, lBackColor, lAlignement)
-                For Each lBilan In lBilanListeFout
+                lRow = lListeRows.AddNewRow(17 + 4, lBilanListe)
+                lRow.Add(lLibellé, lBackColor, lAlignement)
+                For Each lBilan In lBilanListe
                     lRow.Add(0)
                     lRow.Add(lBilan.AMasculin, lBackColor)
                     lRow.Add(lBilan.AFéminin, lBackColor)
@@ -220,7 +220,7 @@ Partial Friend Class FBilan_Général
                                                   New ClsImprimePosition() {New ClsImprimePosition(10, 190),
                                                                             New ClsImprimePosition(17, 19, 1, 10, 10, 10, 10, 1, 10, 10, 10, 10, 1, 10, 10, 10, 10, 1, 10, 10, 10, 10)})
         Dim lImprimePage = lImprimeCahier.NewFeuille(1).AddPage(SP_Imprime_Liste_Entête(35, tTitre))
-        Dim ligneFout As ClsImprimeLigne
+        Dim lLigne As ClsImprimeLigne
 
         Dim lI As Integer, lJ As Integer
         For Each lBilanListe As ClsBilanListe In vListe
@@ -234,20 +234,20 @@ Partial Friend Class FBilan_Général
                 Else
                     lImprimePage.AddInterligne(3)
                 End If
-                ligneFout = lImprimePage.NewLigne(1)
-                ligneFout.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString), 21)
+                lLigne = lImprimePage.NewLigne(1)
+                lLigne.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString), 21)
                 lI += 1
                 lJ = 0
             Else
                 ' One label cell plus five cells per ClsBilan: a blank spacer and four figures.
-                ligneFout = lImprimePage.NewLigne(1 + (lBilanListe.Count * 5))
-                ligneFout.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)), If(lJ = 4, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
+                lLigne = lImprimePage.NewLigne(1 + (lBilanListe.Count * 5))
+                lLigne.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)), If(lJ = 4, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
                 For Each lBilan As ClsBilan In lBilanListe
-                    ligneFout.Add(SNULL)
-                    ligneFout.Add(lBilan.AMasculin)
-                    ligneFout.Add(lBilan.AFéminin)
-                    ligneFout.Add(lBilan.AMasculin + lBilan.AFéminin)
-                    ligneFout.Add(lBilan.Count)
+                    lLigne.Add(SNULL)
+                    lLigne.Add(lBilan.AMasculin)
+                    lLigne.Add(lBilan.AFéminin)
+                    lLigne.Add(lBilan.AMasculin + lBilan.AFéminin)
+                    lLigne.Add(lBilan.Count)
                 Next
                 lJ += 1
             End If
@@ -259,33 +259,33 @@ Partial Friend Class FBilan_Général
     Private Function SP_Imprime_Liste_Entête(vNombre As Integer, vTitre As String) As ClsImprimePage
         Dim lImprimePage As New ClsImprimePage(8 + vNombre)
         lImprimePage.AddTitre(vTitre, False, 1)
-        Dim ligneFout = lImprimePage.NewLigne(1, False, -2)
-        ligneFout.Add("Conférence")
+        Dim lLigne = lImprimePage.NewLigne(1, False, -2)
+        lLigne.Add("Conférence")
         ' Nine cells: a blank, then a blank and a name spanning four cells for each category and
         ' for Total.
-        ligneFout = lImprimePage.NewLigne(9)
-        ligneFout.Add(SNULL)
+        lLigne = lImprimePage.NewLigne(9)
+        lLigne.Add(SNULL)
         For Each lCatégorie As ClsEnum(Of ECatégorie) In CECatégorie.Values
-            ligneFout.Add(SNULL)
-            ligneFout.Add(lCatégorie.AString, 4)
+            lLigne.Add(SNULL)
+            lLigne.Add(lCatégorie.AString, 4)
         Next
-        ligneFout.Add(SNULL)
-        ligneFout.Add("Total", 4)
+        lLigne.Add(SNULL)
+        lLigne.Add("Total", 4)
         ' Twenty-one cells to line up with the figure rows below.
-        ligneFout = lImprimePage.NewLigne(21)
-        ligneFout.Add(SNULL)
+        lLigne = lImprimePage.NewLigne(21)
+        lLigne.Add(SNULL)
         For lI = 0 To CECatégorie.Count
-            ligneFout.Add(SNULL)
-            ligneFout.Add("Mas.")
-            ligneFout.Add("Fém.")
-            ligneFout.Add("Total")
-            ligneFout.Add("Club")
+            lLigne.Add(SNULL)
+            lLigne.Add("Mas.")
+            lLigne.Add("Fém.")
+            lLigne.Add("Total")
+            lLigne.Add("Club")
         Next
         Return lImprimePage
     End Function
 
     Private Function SP_CSV_Bilan(vListe As List(Of ClsBilanListe)) As String
-        Dim lTableFout As New ClsTable(32)
+        Dim lTableau As New ClsTable(32)
 
         Dim lTable As New ClsTable(5)
         lTable.Add("Conférence")
@@ -295,18 +295,18 @@ Partial Friend Class FBilan_Général
             lTable.Add(lCatégorie.AString & ";;;")
         Next
         lTable.Add("Total")
-        Dim lStringFout As String = lTable.JoinCSV(";")
+        Dim lTexte As String = lTable.JoinCSV(";")
         lTable = Nothing
-        lTableFout.Add(lStringFout)
+        lTableau.Add(lTexte)
 
         lTable = New ClsTable(5)
         lTable.Add(String.Empty)
         For lK = 0 To CECatégorie.Count
             lTable.Add("Mas.;Fém.;Total;Club")
         Next
-        lStringFout = lTable.JoinCSV(";")
+        lTexte = lTable.JoinCSV(";")
         lTable = Nothing
-        lTableFout.Add(lStringFout)
+        lTableau.Add(lTexte)
 
         Dim lI As Integer, lJ As Integer
         For Each lBilanListe As ClsBilanListe In vListe
@@ -314,7 +314,7 @@ Partial Friend Class FBilan_Général
             ' Same block detection as printing: a title line on the first row and after every five
             ' conférence rows.
             If lI = 0 OrElse lJ = 5 Then
-                lTableFout.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString))
+                lTableau.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString))
                 lI += 1
                 lJ = 0
             Else
@@ -326,17 +326,17 @@ Partial Friend Class FBilan_Général
                     lTable.Add(lBilan.AMasculin + lBilan.AFéminin)
                     lTable.Add(lBilan.Count)
                 Next
-                lStringFout = lTable.JoinCSV(";")
+                lTexte = lTable.JoinCSV(";")
                 lTable = Nothing
-                lTableFout.Add(lStringFout)
+                lTableau.Add(lTexte)
                 lJ += 1
             End If
         Next
 
-        lStringFout = lTableFout.Join(SCRLF)
-        lTableFout = Nothing
+        lTexte = lTableau.Join(SCRLF)
+        lTableau = Nothing
 
-        Return lStringFout
+        Return lTexte
     End Function
 
 #End Region

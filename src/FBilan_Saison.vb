@@ -138,7 +138,7 @@ Partial Friend Class FBilan_Saison
 
         Dim arClubStr As String
         For Each arSite In CListeSaison.Item(arSaison).Values
-            For Each arEquipeClub In arSite(ModEnumération.ECSMSexe.Masculin).Values
+            For Each arEquipeClub In arSite(ModEnumération.EFenêtre.Préparation).Values
                 ' Present counts come from the club entry itself, while planned counts are summed
                 ' over its teams. A club with no teams therefore shows zeros when planned.
                 If arPrésents Then
@@ -208,15 +208,14 @@ Partial Friend Class FBilan_Saison
     Private Function SP_Imprime_Liste(vButton As Boolean, vListe As List(Of ClsClubRésultats)) As ClsImprimeCahier
 
         Dim arSélection As Boolean
-        Dim arListe As ClsClubRésultats
-        Dim ar2 As Integer
+        Dim arClub As ClsClubRésultats
+        Dim arIndex As Integer
         Dim arCompteurLigne As Integer
         Dim arCompteurLigneSeparateur As Integer
         Dim arCompteurColonne As Integer
 
         Dim arImprimeLigne As ClsImprimeLigne
         Dim arNombreLigne As Integer
-        Dim arHauteur As Integer
         Dim arSéparateur As Integer
         Dim arColonneSélect = New List(Of Boolean)(AFormat.Count)
 
@@ -232,10 +231,10 @@ Partial Friend Class FBilan_Saison
             arNombreColonne = 104
         End If
 
-        ' This gives one flag per result slot, so the indexes match arListe(ar2) below. The flag
+        ' This gives one flag per result slot, so the indexes match arClub(arIndex) below. The flag
         ' count must equal the row's slot count.
-        For ar2 = 3 To AFormat.Count - 1
-            arColonneSélect.Add(AFormat(ar2) <> 1)
+        For arIndex = 3 To AFormat.Count - 1
+            arColonneSélect.Add(AFormat(arIndex) <> 1)
         Next
 
         Dim arTitre = U_Saison.Get_Enum(Of ModEnumération.ESaison).ToString & " " & U_Joueurs.Get_Enum(Of ELJoueurs).ToString
@@ -250,7 +249,7 @@ Partial Friend Class FBilan_Saison
         Dim arImprimeFeuille As ClsImprimeFeuille = arImprimeCahier.NewFeuille(ModSousProgrammes.SPC_Nombre_Page(arNbListe, arNombreLigne))
         Dim arImprimePage As New ClsImprimePage(arNbLignes)
 
-        For Each arListe In vListe
+        For Each arClub In vListe
             ' The counter runs down once per row. When it reaches zero, a new page starts with its
             ' own header.
             If arCompteurLigne <= 0 Then
@@ -266,14 +265,14 @@ Partial Friend Class FBilan_Saison
                 arImprimePage.AddSéparateur()
             End If
 
-            arImprimeLigne = arImprimePage.NewLigne(arListe.Count + 2)
+            arImprimeLigne = arImprimePage.NewLigne(arClub.Count + 2)
 
-            arImprimeLigne.Add(arListe.AClub, StringAlignment.Near, ModEnumération.ECadre.Tout)
+            arImprimeLigne.Add(arClub.AClub, StringAlignment.Near, ModEnumération.ECadre.Tout)
             arImprimeLigne.Add(ModTables.SNULL)
 
-            For ar2 = 0 To arListe.Count - 1
-                If arColonneSélect(ar2) Then
-                    arImprimeLigne.Add(arListe(ar2))
+            For arIndex = 0 To arClub.Count - 1
+                If arColonneSélect(arIndex) Then
+                    arImprimeLigne.Add(arClub(arIndex))
                 Else
                     arImprimeLigne.Add(ModTables.SNULL)
                 End If
@@ -292,7 +291,7 @@ Partial Friend Class FBilan_Saison
 
         Dim arLigne = arPage.NewLigne(1, False)
         arLigne.Add("Club")
-        Dim ar2 As Integer
+        Dim arBloc As Integer
 
         ' This is one leading blank plus a spacer and a label for each category, plus a spacer and
         ' "Total". With three categories that makes 9 cells.
@@ -308,7 +307,7 @@ Partial Friend Class FBilan_Saison
         ' cells each. With three categories that gives 17 cells, the width of a data row.
         arLigne = arPage.NewLigne((ModEnumération.CECatégorie.Count + 1) * 4 + 1)
         arLigne.Add(ModTables.SNULL)
-        For ar2 = 0 To ModEnumération.CECatégorie.Count
+        For arBloc = 0 To ModEnumération.CECatégorie.Count
             arLigne.Add(ModTables.SNULL)
             arLigne.Add("Mas.")
             arLigne.Add("Fém.")
@@ -334,7 +333,7 @@ Partial Friend Class FBilan_Saison
 
         arLigne = New ClsTable((ModEnumération.CESaison.Count) * (ModEnumération.CEConférence.Count + 1) + 1)
         arLigne.Add(String.Empty)
-        For ar2 = 0 To ModEnumération.CECatégorie.Count
+        For arBloc = 0 To ModEnumération.CECatégorie.Count
             arLigne.Add("Mas.")
             arLigne.Add("Fém.")
             arLigne.Add("Total")
@@ -342,15 +341,15 @@ Partial Friend Class FBilan_Saison
         arTableau.Add(arLigne.JoinCSV(";"))
 
         arLigne = Nothing
-        Dim ar1 As Integer
-        For Each arListe In vListe
-            arLigne = New ClsTable(arListe.Count + 1)
-            arLigne.Add(arListe.AClub)
-            For ar1 = 0 To arListe.Count - 1
+        Dim arIndex As Integer
+        For Each arClub In vListe
+            arLigne = New ClsTable(arClub.Count + 1)
+            arLigne.Add(arClub.AClub)
+            For arIndex = 0 To arClub.Count - 1
                 ' Spacer slots are skipped, so each data row has 1 + 12 cells, aligned with the
                 ' two header rows.
-                If AFormat(ar1 + 3) <> 1 Then
-                    arLigne.Add(arListe(ar1))
+                If AFormat(arIndex + 3) <> 1 Then
+                    arLigne.Add(arClub(arIndex))
                 End If
             Next
             arTableau.Add(arLigne.JoinCSV(";"))

@@ -87,12 +87,12 @@ Friend Class FSaisieCouleurs
 
     Private Sub SP_Grille_Initialisation()
         Dim lW As Integer
-        Dim lHeigth As Integer
+        Dim lHeight As Integer
         Dim lColumns As ClsColumn()
 
         ' This must stay equal to the height used in SP_Affichage_Couleur, or the rows split
         ' across the three grids will not match their size.
-        lHeigth = CTaille + CFormBounds.Delta_Height
+        lHeight = CTaille + CFormBounds.Delta_Height
         lColumns = {New ClsColumn("Nom", 170, False, True),
                     New ClsColumn("Hex", 80, False, True),
                     New ClsColumn("Color", 152, False, True)}
@@ -100,7 +100,7 @@ Friend Class FSaisieCouleurs
             Call .Paramètres_Init(ADimension, lColumns, {}, ModEcran.EGrille.Sélect, 19, SortOrder.None, False, True, True)
 
             .Column_Visible({0}) = False
-            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeigth, ScrollBars.None, 0, -1, -1, True, False)
+            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeight, ScrollBars.None, 0, -1, -1, True, False)
             Call .Column_Ajuste(3)
             ' Each grid is placed 20 pixels right of the previous one, and U_TriColumn follows the
             ' third.
@@ -115,7 +115,7 @@ Friend Class FSaisieCouleurs
             Call .Paramètres_Init(ADimension, lColumns, {}, ModEcran.EGrille.Sélect, 19, SortOrder.None, False, True, True)
 
             .Column_Visible({0}) = False
-            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeigth, ScrollBars.None, 0, -1, -1, True, False)
+            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeight, ScrollBars.None, 0, -1, -1, True, False)
             Call .Column_Ajuste(3)
             lW = .Right + 20
         End With
@@ -130,7 +130,7 @@ Friend Class FSaisieCouleurs
             .Column_Visible({0}) = False
             ' Only the third grid scrolls, because it receives every row beyond the first two
             ' grids.
-            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeigth, ScrollBars.Vertical, 0, -1, -1, True, False)
+            Call .Column_Init(New ClsTriColumns(SortOrder.None, 1), -1, lHeight, ScrollBars.Vertical, 0, -1, -1, True, False)
             Call .Column_Ajuste(3)
             lW = .Right + 20
         End With

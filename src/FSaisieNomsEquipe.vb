@@ -198,10 +198,10 @@ Partial Class FSaisieNomsEquipe
 
     Private Sub SP_Affichage()
         Dim vSaison As ESaison
-        Dim vSite As String
+        Dim vNomSite As String
 
         Dim vListeSaison As ClsListeSites
-        Dim vSite1 As ClsSite
+        Dim vSite As ClsSite
 
         Dim vListeClub As ClsListeEquipeClub
         Dim vEquipe As ClsEquipe
@@ -216,9 +216,9 @@ Partial Class FSaisieNomsEquipe
         Dim vListeRow As ClsListeRow
 
         vSaison = U_Saison.Get_Enum(Of ESaison)()
-        vSite = U_Site.Get_Texte(2)
+        vNomSite = U_Site.Get_Texte(2)
 
-        vSite1 = Nothing
+        vSite = Nothing
         vListeSaison = Nothing
 
         '1 - tri de la liste d'origine
@@ -231,13 +231,13 @@ Partial Class FSaisieNomsEquipe
             vNomEquipe.AUtilisé = False
         Next
 
-        '3 - si vSite existe : ajoute le tag Utilisé selon les noms du site
+        '3 - si vNomSite existe : ajoute le tag Utilisé selon les noms du site
         If CListeSaison.TryGetValue(vSaison, vListeSaison) Then
-            If vListeSaison.TryGetValue(vSite, vSite1) Then
-                U_Ville.Set_Texte = vSite1.ANomVille
-                U_Dates.Set_Date = vSite1.ANomDate
+            If vListeSaison.TryGetValue(vNomSite, vSite) Then
+                U_Ville.Set_Texte = vSite.ANomVille
+                U_Dates.Set_Date = vSite.ANomDate
 
-                For Each vListeClub In vSite1(1).Values
+                For Each vListeClub In vSite(1).Values
                     For Each vEquipe In vListeClub
                         If vEquipe.AIndexNom <> 0 Then
                             ' AIndexNom is 1-based and 0 means the team has no name. The index is

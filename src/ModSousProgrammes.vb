@@ -24,37 +24,37 @@ Module ModSousProgrammes
 
 		' Convert the starting index from a negative value (a measure from the
 		' end of the string) into the proper location.
-		Dim temp_start As Integer = vStart
+		Dim lDébut As Integer = vStart
 		' Start -2 on "abcdef" gives 4; length 0 then means the whole string, clipped to 2, so the
 		' result is "ef".
-		If (temp_start < 0) Then temp_start += vTexte.Length
+		If (lDébut < 0) Then lDébut += vTexte.Length
 		' A start still negative after the shift, such as -9 on "abc", points past the end and
 		' yields an empty string.
-		If (temp_start < 0) Then temp_start = vTexte.Length
+		If (lDébut < 0) Then lDébut = vTexte.Length
 
 		' A length of 0 means the whole string; a negative length is
 		' measured from the end of the string.
-		Dim temp_length As Integer = vLongueur
-		If (temp_length = 0) Then
-			temp_length = vTexte.Length
-		ElseIf (temp_length < 0) Then
-			temp_length += vTexte.Length
+		Dim lLongueur As Integer = vLongueur
+		If (lLongueur = 0) Then
+			lLongueur = vTexte.Length
+		ElseIf (lLongueur < 0) Then
+			lLongueur += vTexte.Length
 		End If
 
 		' If there aren't length characters between start and the end of the
 		' string, return just the characters to the end of the string.
-		If (temp_start + temp_length > vTexte.Length) Then temp_length = vTexte.Length - temp_start
+		If (lDébut + lLongueur > vTexte.Length) Then lLongueur = vTexte.Length - lDébut
 
 		' If the length is still negative, return an empty string.
-		If (temp_length < 0) Then
+		If (lLongueur < 0) Then
 			' Also reached when start lies beyond the end: length goes negative and the result is
 			' empty.
-			temp_start = vTexte.Length
-			temp_length = 0
+			lDébut = vTexte.Length
+			lLongueur = 0
 		End If
 
 		' Extract and return the substring.
-		Return vTexte.Substring(temp_start, temp_length)
+		Return vTexte.Substring(lDébut, lLongueur)
 
 	End Function
 	''' <summary>
