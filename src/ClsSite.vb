@@ -391,7 +391,7 @@ Friend Class ClsSite
 
             ' Counts restart for each club. The Total row recounts from the teams copied into
             ' Club_Tot.
-            Array.Clear(Compte, 0, 21)
+            Array.Clear(Compte, 0, Compte.Length)
 
             For Each Equipe As ClsEquipe In Club
                 ' Skipped for Club_Tot itself, which is the list being enumerated.
@@ -620,7 +620,7 @@ Friend Class ClsSite
 
         For Each Club As ClsListeEquipeClub In SourceClub
 
-            Array.Clear(Compte, 0, 21)
+            Array.Clear(Compte, 0, Compte.Length)
 
             For Each Equipe As ClsEquipe In Club
                 If Club.AFenêtre = EFenêtre.Inscription Then

@@ -8,9 +8,8 @@ Partial Friend Class FBilan_Général
         End Sub
 
         Public Sub Ajout(vCatégorie As ECatégorie, vMasculin As Integer, vFéminin As Integer, vClub As String)
-            ' Each ClsBilan is a reference, so the copy made by ToArray still updates the stored
-            ' entry. vCatégorie must point below the last slot, which holds the totals.
-            Dim lBilan As ClsBilan = MyBase.ToArray()(vCatégorie)
+            ' vCatégorie must point below the last slot, which holds the totals.
+            Dim lBilan As ClsBilan = Item(vCatégorie)
             lBilan.AMasculin += vMasculin
             lBilan.AFéminin += vFéminin
             ' Count on a ClsBilan is the number of distinct club names, so a club that comes back
@@ -21,7 +20,7 @@ Partial Friend Class FBilan_Général
             ' The last slot totals all categories. A club playing in two categories is still
             ' counted once here, so this club figure can be lower than the sum of the category
             ' figures.
-            lBilan = MyBase.ToArray()(MyBase.Count - 1)
+            lBilan = Item(Count - 1)
             lBilan.AMasculin += vMasculin
             lBilan.AFéminin += vFéminin
             If Not lBilan.Contains(vClub) Then
@@ -176,7 +175,7 @@ Partial Friend Class FBilan_Général
             ' Title row of a season block. Its empty ClsBilanListe is what the CSV and print loops
             ' receive for this row and treat as a title.
             lRow = lListeRows.AddNewRow(1, New ClsBilanListe(0))
-            lRow.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString))
+            lRow.Add(If(lI = CESaison.Count, "Total", CType(lI, ESaison).ToString))
             For lJ = 0 To lListe(lI).Count - 1
                 Dim lBilanListe = lListe(lI)(lJ)
                 Dim lAlignement As DataGridViewContentAlignment
@@ -184,14 +183,14 @@ Partial Friend Class FBilan_Général
                 Dim lLibellé As String
                 ' Index 4 is treated as the total slot, both for conférences and for seasons in
                 ' the overall block.
-                If lJ = 4 Then
+                If lJ = CEConférence.Count Then
                     lAlignement = DataGridViewContentAlignment.BottomCenter
                     lBackColor = KnownColor.Control
                     lLibellé = "Total"
                 Else
                     lAlignement = DataGridViewContentAlignment.BottomLeft
                     lBackColor = KnownColor.Transparent
-                    lLibellé = If(lI = 4, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)
+                    lLibellé = If(lI = CESaison.Count, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)
                 End If
                 ' 21 cells: the label, then for each ClsBilan a spacer 0 and four figures. The
                 ' ClsBilanListe tag is what Row_Liste hands back for export.
@@ -228,20 +227,20 @@ Partial Friend Class FBilan_Général
             ' Rows come back in display order: one title row, then five rows per block. lJ = 5
             ' marks the end of a block, and lI numbers the blocks, with 4 labelled Total. Past its
             ' title lI is one ahead, so the rows of that Total block (lI = 5) are seasons.
-            If lI = 0 OrElse lJ = 5 Then
+            If lI = 0 OrElse lJ = CEConférence.Count + 1 Then
                 If lI = 0 Then
                     lImprimePage.AddSéparateur()
                 Else
                     lImprimePage.AddInterligne(3)
                 End If
                 lLigne = lImprimePage.NewLigne(1)
-                lLigne.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString), 21)
+                lLigne.Add(If(lI = CESaison.Count, "Total", CType(lI, ESaison).ToString), 21)
                 lI += 1
                 lJ = 0
             Else
                 ' One label cell plus five cells per ClsBilan: a blank spacer and four figures.
                 lLigne = lImprimePage.NewLigne(1 + (lBilanListe.Count * 5))
-                lLigne.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)), If(lJ = 4, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
+                lLigne.Add(If(lJ = CEConférence.Count, "Total", If(lI = CESaison.Count + 1, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)), If(lJ = CEConférence.Count, StringAlignment.Center, StringAlignment.Near), ECadre.Tout)
                 For Each lBilan As ClsBilan In lBilanListe
                     lLigne.Add(SNULL)
                     lLigne.Add(lBilan.AMasculin)
@@ -313,13 +312,13 @@ Partial Friend Class FBilan_Général
 
             ' Same block detection as printing: a title line on the first row and after every five
             ' conférence rows.
-            If lI = 0 OrElse lJ = 5 Then
-                lTableau.Add(If(lI = 4, "Total", CType(lI, ESaison).ToString))
+            If lI = 0 OrElse lJ = CEConférence.Count + 1 Then
+                lTableau.Add(If(lI = CESaison.Count, "Total", CType(lI, ESaison).ToString))
                 lI += 1
                 lJ = 0
             Else
                 lTable = New ClsTable(17)
-                lTable.Add(If(lJ = 4, "Total", If(lI = 5, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)))
+                lTable.Add(If(lJ = CEConférence.Count, "Total", If(lI = CESaison.Count + 1, CType(lJ, ESaison).ToString, CType(lJ, EConférence).ToString)))
                 For Each lBilan As ClsBilan In lBilanListe
                     lTable.Add(lBilan.AMasculin)
                     lTable.Add(lBilan.AFéminin)

@@ -252,11 +252,10 @@ Friend Class FProjection
     End Sub
 
     Private Sub SP_Dimensionnement()
-        Dim vH2 As Integer = ADimension.AClientSize.Height
         With V_Terrain
             Dim vHeight As Integer
             Dim vRest As Integer
-            Dim vPadding As Integer = vH2 - Me.ClientSize.Height
+            Dim vPadding As Integer = ADimension.AClientSize.Height - Me.ClientSize.Height
             Dim vLargeur As Integer
             Dim vNbColonne As Integer = .Columns.Count - 2
             Dim vWidthT As Integer
@@ -551,7 +550,7 @@ Friend Class FProjection
             "¹" &
             "ESC = Quitter l'affichage¹"
         With V_Explication
-            .Text = CType(New ClsTable(vListe, "¹", 0, "", ""), ClsTable).Join(SCRLF)
+            .Text = New ClsTable(vListe, "¹", 0, "", "").Join(SCRLF)
             .Visible = False
         End With
     End Sub

@@ -33,7 +33,7 @@ Module ModConversion
                                 vResult) Then
 
             ' Empty or unparsable text also gives 0.
-            Return CDbl(0)
+            Return 0
 
         Else
 
@@ -109,8 +109,8 @@ Module ModConversion
 
         Return If(vNombre = 0,
                   String.Empty,
-                  CStr(vNombre.
-                       ToString("#,0"))).
+                  vNombre.
+                       ToString("#,0")).
                Trim
 
     End Function
@@ -119,10 +119,10 @@ Module ModConversion
 
         Return If(vNombre = 0,
                   String.Empty,
-                  CStr(vNombre.
+                  vNombre.
                        ToString("#,0.00").
                        Replace(CDecimalSeparator,
-                               ","))).
+                               ",")).
                Trim
 
     End Function
