@@ -243,7 +243,7 @@ Class ClsEquipeListe
                     For Each EquipeX In EquipeClub
                         ' Only the first clash matters: it turns Couleur red, which colours the
                         ' club's team-count cell.
-                        If CChoix(1).Présence_Equipes(EquipeX, Couleur) Then Exit For
+                        If CChoix(EFenêtre.Inscription).Présence_Equipes(EquipeX, Couleur) Then Exit For
                     Next EquipeX
                 End If
             End If

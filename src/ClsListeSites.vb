@@ -53,8 +53,8 @@ Friend Class ClsListeSites
 
             Dim T6 As New ClsTable(2)
 
-            s = lieu(0).Sauvegardes(lieu.ACatégorie)
-            t = lieu(1).Sauvegardes(lieu.ACatégorie)
+            s = lieu(EFenêtre.Préparation).Sauvegardes(lieu.ACatégorie)
+            t = lieu(EFenêtre.Inscription).Sauvegardes(lieu.ACatégorie)
 
             If Not (String.IsNullOrEmpty(s) AndAlso String.IsNullOrEmpty(t)) Then
 

@@ -36,7 +36,7 @@ Friend Class ClsSalle
 	''' </summary>
 	Public Sub Répartition_Terrain(vRépartition As Boolean, vCroisement As Boolean, ByRef vExempts As Boolean)
 		AAffichages = SP_Terrain_Initialisation()
-		Dim vEquipes As List(Of ClsEquipe) = CChoix(1).Liste_Equipes(ASalle)
+		Dim vEquipes As List(Of ClsEquipe) = CChoix(EFenêtre.Inscription).Liste_Equipes(ASalle)
 		SP_Terrain_Imposée(vEquipes)
 		SP_Terrain_positionnement(vEquipes, vRépartition, ANbTerrain, ANbPoule)
 		' Fallback passes run in order: first the club-spread rule (unless vRépartition skips it),

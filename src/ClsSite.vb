@@ -54,8 +54,8 @@ Friend Class ClsSite
         ANomDate = Today
         ANomVille = String.Empty
 
-        ' The Add order sets the indexes. Me(0) is read as the preparation list, Me(1) as the
-        ' inscription list, and Me(vFenêtre) indexes by the enum value.
+        ' The Add order sets the indexes, so Me(vFenêtre) is the list of that window: the preparation
+        ' list first, then the inscription list.
         Me.Add(New ClsEquipeListe(EFenêtre.Préparation))
         Me.Add(New ClsEquipeListe(EFenêtre.Inscription))
 
@@ -206,8 +206,8 @@ Friend Class ClsSite
     ''' </summary>
     Public Function Sauvegarde_Données(vFenêtre As EFenêtre) As Boolean
 
-        Dim Ret_PREP As String = Me(0).Sauvegardes(ACatégorie)
-        Dim Ret_INSC As String = Me(1).Sauvegardes(ACatégorie)
+        Dim Ret_PREP As String = Me(EFenêtre.Préparation).Sauvegardes(ACatégorie)
+        Dim Ret_INSC As String = Me(EFenêtre.Inscription).Sauvegardes(ACatégorie)
 
         If Not (String.IsNullOrEmpty(Ret_PREP) AndAlso String.IsNullOrEmpty(Ret_INSC)) Then
 

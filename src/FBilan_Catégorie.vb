@@ -236,7 +236,7 @@ Partial Friend Class FBilan_Catégorie
                 AIndex = ACumul + 4
                 ACumul = AIndex + ACalcul.Count * 4
                 For Each ASite In ACalcul.Values
-                    For Each AClub In ASite(0).Values
+                    For Each AClub In ASite(ModEnumération.EFenêtre.Préparation).Values
                         AClef = AClub.AClub
                         ' Clubs are merged by name across all sites and seasons of the category.
                         If ADictionnaire.TryGetValue(AClef, ARésultats) = False Then

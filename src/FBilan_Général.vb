@@ -142,7 +142,7 @@ Partial Friend Class FBilan_Général
                 lSaison = lListeSite.ASaison
                 lConférence = lSites.AConférence
                 lCatégorie = lSites.ACatégorie
-                For Each lClubs In lSites(0).Values
+                For Each lClubs In lSites(EFenêtre.Préparation).Values
                     lClub = lClubs.AClub
                     ' Présents uses the club's actual counts. Préparation sums the boys and girls
                     ' of the club's teams.

@@ -135,7 +135,7 @@ Friend Class FPrincipale
                 lListe.Remove(vSite.AName)
                 CChoix = If(lListe.Count = 0, New ClsSite(vSite.ASaison), lListe.Values(0))
             Case DialogResult.Retry
-                vSite(1).Clear()
+                vSite(EFenêtre.Inscription).Clear()
                 For Each lSalle In vSite.ASalles.Values
                     lSalle.Réinitialisation()
                 Next

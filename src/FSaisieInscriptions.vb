@@ -194,9 +194,9 @@ Friend Class FSaisieInscriptions
             vEquipeClub = Nothing
             vEquipe = DirectCast(vTagCell, ClsEquipe)
             If vEquipe.AMasculin + vEquipe.AFéminin <> 0 Then
-                ' Looked up by club name. A name unknown to CChoix(1) leaves the selection as it
+                ' Looked up by club name. A name unknown to the inscription list leaves the selection as it
                 ' was.
-                If CChoix(1).TryGetValue(vEquipe.AClub, vEquipeClub) Then
+                If CChoix(EFenêtre.Inscription).TryGetValue(vEquipe.AClub, vEquipeClub) Then
                     'L'équipe est déjà enregistrée, on la sélectionne.
                     AEquipes = vEquipeClub
                     ' AEquipe becomes the object held in the clicked cell's tag.
@@ -293,7 +293,7 @@ Friend Class FSaisieInscriptions
         'Ajouter l'équipe uniquement si elle n'est pas encore dans la liste et possède un effectif.
         If Not vNouveau AndAlso AEquipe.AMasculin + AEquipe.AFéminin <> 0 Then AEquipes.Add(AEquipe)
         ' Called on every add or edit, even when a zero-headcount team was left out.
-        CChoix(1).Ajouter_Equipe(AEquipes)
+        CChoix(EFenêtre.Inscription).Ajouter_Equipe(AEquipes)
         ' After a new team the panel is cleared. After an edit the team stays selected and focus
         ' returns to U_Masculin.
         If Not vNouveau Then AEquipe = Nothing
@@ -314,9 +314,9 @@ Friend Class FSaisieInscriptions
         '
         CNomEquipes(AEquipe.AIndexNom - 1).AUtilisé = False
         If AEquipes.Contains(AEquipe) Then AEquipes.Remove(AEquipe)
-        ' A club left with no team is removed from CChoix(1) and deselected.
+        ' A club left with no team is removed from the inscription list and deselected.
         If AEquipes.Count = 0 Then
-            CChoix(1).Supprimer_Equipe(AEquipes)
+            CChoix(EFenêtre.Inscription).Supprimer_Equipe(AEquipes)
             AEquipes = Nothing
         End If
         AEquipe = Nothing
@@ -656,7 +656,7 @@ Friend Class FSaisieInscriptions
 
     Private Sub SP_Affichage_Equipe()
         'Affichage des équipes
-        U_Equipes.Ecran_Affichage(CChoix(1).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
+        U_Equipes.Ecran_Affichage(CChoix(EFenêtre.Inscription).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
     End Sub
 
     Private Sub SP_Affichage_Club()
@@ -712,8 +712,8 @@ Friend Class FSaisieInscriptions
             U_Rang.Enum_Initial = AEquipe.ARang
         End If
         With U_Abrégé
-            ' The abbreviation list is restricted to club names present in CChoix(1), sorted.
-            .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(1).Keys))
+            ' The abbreviation list is restricted to club names present in the inscription list, sorted.
+            .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(EFenêtre.Inscription).Keys))
             .Set_Texte = vNomClub
         End With
     End Sub
@@ -792,9 +792,9 @@ Friend Class FSaisieInscriptions
             '
             vNom = .Get_Texte
             .PrésentModifier(vPresent, vModif)
-            ' A changed club name is accepted only if it is not a key of CChoix(0) or maps to the
+            ' A changed club name is accepted only if it is not a key of the preparation list or maps to the
             ' selected club itself.
-            .Set_ColorText = vPresent AndAlso (Not vModif OrElse (vModif AndAlso (Not CChoix(0).TryGetValue(vNom, vEQ) OrElse vEQ Is AEquipes)))
+            .Set_ColorText = vPresent AndAlso (Not vModif OrElse (vModif AndAlso (Not CChoix(EFenêtre.Préparation).TryGetValue(vNom, vEQ) OrElse vEQ Is AEquipes)))
             .PrésentColor(vPresent)
         End With
         Dim vTexte As String
@@ -1194,13 +1194,13 @@ Friend Class FSaisieInscriptions
         Dim vTitre As String = "Clubs du rassemblement" & CChoix.Titre_Texte
         Dim vTFichier As String = "Clubs" & CChoix.Titre_Fichier
         vDemi = vHCP1 * 2
-        vP = CChoix(1).Values.Count
+        vP = CChoix(EFenêtre.Inscription).Values.Count
         Dim vImprime As New ClsImprimeCahier(1, vHCP, vTFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {20, 180}), New ClsImprimePosition(New Double() {20, 20, 1, 10, 30, 18, 1, 16, 16, 16, 1, 16, 16, 16})})
         Dim vFeuille As ClsImprimeFeuille = vImprime.NewFeuille(SPC_Nombre_Page(vP, vHCP1))
         Dim vImprimePage As New ClsImprimePage(vDemi)
         Dim vResultat As String
         Dim vTotal() As Integer
-        For Each vEquipClub In CChoix(1).Values
+        For Each vEquipClub In CChoix(EFenêtre.Inscription).Values
             ReDim vTotal(2)
             vNombre = vEquipClub.Count
             vI = 0

@@ -237,7 +237,7 @@ Partial Class FSaisieNomsEquipe
                 U_Ville.Set_Texte = vSite.ANomVille
                 U_Dates.Set_Date = vSite.ANomDate
 
-                For Each vListeClub In vSite(1).Values
+                For Each vListeClub In vSite(EFenêtre.Inscription).Values
                     For Each vEquipe In vListeClub
                         If vEquipe.AIndexNom <> 0 Then
                             ' AIndexNom is 1-based and 0 means the team has no name. The index is

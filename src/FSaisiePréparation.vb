@@ -41,8 +41,8 @@ Friend Class FSaisiePréparation
         End With
         With U_Fichier
             .Tag_Enum = GetType(ELFichier)
-            .Texte(ELFichier.Transfert) = If(CChoix(1).Count = 0, "Transfert Inscriptions", "Réinit. Inscriptions")
-            .Enabled(ELFichier.Transfert) = CChoix(0).Count <> 0
+            .Texte(ELFichier.Transfert) = If(CChoix(EFenêtre.Inscription).Count = 0, "Transfert Inscriptions", "Réinit. Inscriptions")
+            .Enabled(ELFichier.Transfert) = CChoix(EFenêtre.Préparation).Count <> 0
         End With
 
         SP_Grille_Initialisation()
@@ -155,7 +155,7 @@ Friend Class FSaisiePréparation
             If (AEquipe.AMasculin + AEquipe.AFéminin) <> 0 Then AEquipes.Add(AEquipe)
         End If
 
-        CChoix(0).Ajouter_Equipe(AEquipes)
+        CChoix(EFenêtre.Préparation).Ajouter_Equipe(AEquipes)
 
         ' After an addition the selection is dropped so the next entry starts empty. After a
         ' modification the same entry stays selected and focus returns to the first count.
@@ -174,7 +174,7 @@ Friend Class FSaisiePréparation
 
         ' Once a club has no team left, it is removed from the preparation and deselected.
         If AEquipes.Count = 0 Then
-            CChoix(0).Supprimer_Equipe(AEquipes)
+            CChoix(EFenêtre.Préparation).Supprimer_Equipe(AEquipes)
             AEquipes = Nothing
         End If
         AEquipe = Nothing
@@ -233,8 +233,8 @@ Friend Class FSaisiePréparation
         If VChoix = ELFichier.Transfert Then
             SP_Transfert()
             With U_Fichier
-                .Texte(ELFichier.Transfert) = If(CChoix(1).Count = 0, "Transfert Inscriptions", "Réinit. Inscriptions")
-                .Enabled(ELFichier.Transfert) = CChoix(0).Count <> 0
+                .Texte(ELFichier.Transfert) = If(CChoix(EFenêtre.Inscription).Count = 0, "Transfert Inscriptions", "Réinit. Inscriptions")
+                .Enabled(ELFichier.Transfert) = CChoix(EFenêtre.Préparation).Count <> 0
             End With
         Else
             ' The background shows the outcome of the save: LightGreen when Sauvegarde_Données
@@ -319,7 +319,7 @@ Friend Class FSaisiePréparation
     End Sub
 
     Private Sub SP_Affichage_Equipe()
-        U_Equipes.Ecran_Affichage(CChoix(0).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
+        U_Equipes.Ecran_Affichage(CChoix(EFenêtre.Préparation).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
     End Sub
 
     Private Sub SP_Affichage_Club()
@@ -385,7 +385,7 @@ Friend Class FSaisiePréparation
 
         With U_Abrégé
             ' The combo offers the clubs already present in the preparation, sorted by name.
-            .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(0).Keys))
+            .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(EFenêtre.Préparation).Keys))
             .Set_Texte = VClub
         End With
 
@@ -401,9 +401,9 @@ Friend Class FSaisiePréparation
         With U_Club
             .PrésentModifier(VExiste, VModifClub)
             ' The club name shows as valid when it is present and either unchanged or renamed. A
-            ' renamed club is valid only if the new name is not yet in CChoix(0) or already
+            ' renamed club is valid only if the new name is not yet in the preparation list or already
             ' belongs to this same list.
-            .Set_ColorText = VExiste AndAlso (Not VModifClub OrElse (VModifClub AndAlso (Not CChoix(0).TryGetValue(.Get_Texte, VAEquipes) OrElse VAEquipes Is AEquipes)))
+            .Set_ColorText = VExiste AndAlso (Not VModifClub OrElse (VModifClub AndAlso (Not CChoix(EFenêtre.Préparation).TryGetValue(.Get_Texte, VAEquipes) OrElse VAEquipes Is AEquipes)))
             .PrésentColor(VExiste)
         End With
 
@@ -436,7 +436,7 @@ Friend Class FSaisiePréparation
 
         B_Valider_Réel.Enabled = U_Masculin_Réel.Modifier OrElse U_Féminin_Réel.Modifier
 
-        U_Fichier.Enabled(ELFichier.Transfert) = CChoix(0).Count <> 0
+        U_Fichier.Enabled(ELFichier.Transfert) = CChoix(EFenêtre.Préparation).Count <> 0
 
     End Sub
 
@@ -445,16 +445,16 @@ Friend Class FSaisiePréparation
     Private Sub SP_Transfert()
         Dim VIndex As DialogResult
 
-        ' While CChoix(1) is empty, this copies the preparation into the registrations. Otherwise,
+        ' While the inscription list is empty, this copies the preparation into the registrations. Otherwise,
         ' after confirmation, it clears them and leaves the preparation untouched.
-        If CChoix(1).Count = 0 Then
+        If CChoix(EFenêtre.Inscription).Count = 0 Then
             '     Ajouter toutes les inscriptions dans Choix(1)
-            For Each VEngagements In CChoix(0).Values
-                CChoix(1).Ajouter_Equipe(New ClsListeEquipeClub(EFenêtre.Inscription, VEngagements))
+            For Each VEngagements In CChoix(EFenêtre.Préparation).Values
+                CChoix(EFenêtre.Inscription).Ajouter_Equipe(New ClsListeEquipeClub(EFenêtre.Inscription, VEngagements))
             Next
 
             '     Réserver l'index de nom d'équipe
-            For Each VEngagements In CChoix(1).Values
+            For Each VEngagements In CChoix(EFenêtre.Inscription).Values
                 For Each VEquipe In VEngagements
                     ' An AIndexNom of 0 means no team name is assigned yet, so a free one is
                     ' taken. AIndexNom is 1-based, hence the "- 1" when marking it used.
@@ -473,7 +473,7 @@ Friend Class FSaisiePréparation
             ' Any answer other than OK leaves the registrations and rooms as they are.
             If VIndex <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-            CChoix(1).Clear()
+            CChoix(EFenêtre.Inscription).Clear()
             For Each VSalle In CChoix.ASalles.Values
                 VSalle.Réinitialisation()
             Next

@@ -126,7 +126,7 @@ Friend Class FSaisiePréparationU7
     ' stored, though the club itself is still passed to Ajouter_Equipe.
     If Not lDéjà AndAlso AEquipe.AMasculin + AEquipe.AFéminin <> 0 Then AEquipes.Add(AEquipe)
 
-    CChoix(0).Ajouter_Equipe(AEquipes)
+    CChoix(EFenêtre.Préparation).Ajouter_Equipe(AEquipes)
 
     SP_Affichage_Equipe()
     SP_Affichage_Saisie()
@@ -142,7 +142,7 @@ Friend Class FSaisiePréparationU7
     ' Removing the last team drops the whole club and clears AEquipes, which disables both frames
     ' on redisplay.
     If AEquipes.Count = 0 Then
-      CChoix(0).Supprimer_Equipe(AEquipes)
+      CChoix(EFenêtre.Préparation).Supprimer_Equipe(AEquipes)
 
       AEquipes = Nothing
     End If
@@ -233,7 +233,7 @@ Friend Class FSaisiePréparationU7
   End Sub
 
   Private Sub SP_Affichage_Equipe()
-    U_Equipes.Ecran_Affichage(CChoix(0).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
+    U_Equipes.Ecran_Affichage(CChoix(EFenêtre.Préparation).Affichage_Equipes(AEquipes), 1, 1, EAffichage.SélectionDébut)
   End Sub
 
   Private Sub SP_Affichage_Saisie()
@@ -282,7 +282,7 @@ Friend Class FSaisiePréparationU7
 
     'Combo SANS le CAjouter
     With U_Abrégé
-      .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(0).Keys))
+      .Set_Combos = CNomClubs.Club_Liste(New SortedSet(Of String)(CChoix(EFenêtre.Préparation).Keys))
 
       'Texte
       .Set_Texte = lNomClub
@@ -300,7 +300,7 @@ Friend Class FSaisiePréparationU7
       .PrésentModifier(lPossible, lGestion)
 
       'Erreur de Nom si CClubs contient la saisi mais pas avec la même référence
-      .Set_ColorText = lPossible AndAlso (Not lGestion OrElse (lGestion AndAlso (Not CChoix(0).TryGetValue(.Get_Texte, lENom) OrElse lENom Is AEquipes)))
+      .Set_ColorText = lPossible AndAlso (Not lGestion OrElse (lGestion AndAlso (Not CChoix(EFenêtre.Préparation).TryGetValue(.Get_Texte, lENom) OrElse lENom Is AEquipes)))
 
       .PrésentColor(lPossible)
     End With
