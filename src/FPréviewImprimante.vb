@@ -48,9 +48,9 @@ Friend Class FPréviewImprimante
             End If
             'Imprimante par défaut
             Dim TEtatDuplix As Duplex
-            ' Duplex is offered only for more than one page, and only if AFormat bit 2 is clear.
+            ' Duplex is offered only for more than one page, and only if its Simplex bit is clear.
             ' Otherwise it is fixed to Simplex and hidden.
-            If .APages.Count <= 1 OrElse AImprime.AFormat(2) Then
+            If .APages.Count <= 1 OrElse AImprime.AFormat(EFormatPage.Simplex) Then
                 'Format d'impression
                 TEtatDuplix = Duplex.Simplex
                 U_RectoVerso.Visible = False
@@ -74,44 +74,44 @@ Friend Class FPréviewImprimante
         ' lower mask gives its checked state. Visible boxes are stacked from 20. With all four
         ' visible, their tops are 20, 40, 65 and 85, and the height is 110.
         With B_Entête
-            If TFormat(8) Then
+            If TFormat(EFormatPage.EntêteJamais) Then
                 .Visible = False
             Else
                 .Top = TTop
                 TTop += 20
             End If
-            .Enabled = Not TFormat(8)
-            .Checked = TFormat(4)
+            .Enabled = Not TFormat(EFormatPage.EntêteJamais)
+            .Checked = TFormat(EFormatPage.Entête)
         End With
         With B_PiedPage
-            If TFormat(32) Then
+            If TFormat(EFormatPage.PiedJamais) Then
                 .Visible = False
             Else
                 .Top = TTop
                 TTop += 25
             End If
-            .Enabled = Not TFormat(32)
-            .Checked = TFormat(16)
+            .Enabled = Not TFormat(EFormatPage.PiedJamais)
+            .Checked = TFormat(EFormatPage.Pied)
         End With
         With B_Date
-            If TFormat(512) Then
+            If TFormat(EFormatPage.JourJamais) Then
                 .Visible = False
             Else
                 .Top = TTop
                 TTop += 20
             End If
-            .Enabled = Not TFormat(512)
-            .Checked = TFormat(256)
+            .Enabled = Not TFormat(EFormatPage.JourJamais)
+            .Checked = TFormat(EFormatPage.Jour)
         End With
         With B_Heure
-            If TFormat(2048) Then
+            If TFormat(EFormatPage.HeureJamais) Then
                 .Visible = False
             Else
                 .Top = TTop
                 TTop += 25
             End If
-            .Enabled = Not TFormat(2048)
-            .Checked = TFormat(1024)
+            .Enabled = Not TFormat(EFormatPage.HeureJamais)
+            .Checked = TFormat(EFormatPage.Heure)
         End With
         With U_Choix
             .Height = TTop
@@ -144,10 +144,10 @@ Friend Class FPréviewImprimante
     ''' </summary>
     Private Sub B_Click(sender As Object, e As EventArgs) Handles B_Heure.Click, B_PiedPage.Click, B_Entête.Click, B_Date.Click
         'Sauvegarde de l'affichage
-        AImprime.AFormat(4) = B_Entête.Checked
-        AImprime.AFormat(16) = B_PiedPage.Checked
-        AImprime.AFormat(256) = B_Date.Checked
-        AImprime.AFormat(1024) = B_Heure.Checked
+        AImprime.AFormat(EFormatPage.Entête) = B_Entête.Checked
+        AImprime.AFormat(EFormatPage.Pied) = B_PiedPage.Checked
+        AImprime.AFormat(EFormatPage.Jour) = B_Date.Checked
+        AImprime.AFormat(EFormatPage.Heure) = B_Heure.Checked
         'Nouvel affichage
         ADelegateImprimer.Invoke(AImprime)
         ' The preview is rebuilt only after the format bits are saved and the delegate is called,
