@@ -4,11 +4,11 @@ Class ClsFeuillesMarque
     Private APoint As Point
     Private AFond As Boolean
 
-    Private Const CNbPage As Integer = 168
+    Private Const CFormatPage As Integer = 168
 
     Public Function Imprimer() As ClsImprimeCahier
         Dim NewStrucImpAff As ClsImprimeDessin
-        Dim FeuillesMarque As New ClsImprimeCahier(1, CNbPage, "Feuille rassemblement", {New ClsImprimePosition(15, 185)})
+        Dim FeuillesMarque As New ClsImprimeCahier(1, CFormatPage, "Feuille rassemblement", {New ClsImprimePosition(15, 185)})
         With FeuillesMarque
 
             ' Both pages draw the same sheet through Affichage, differing only in their

@@ -42,8 +42,8 @@ Friend Class ClsListeSites
         Dim T3 As New ClsTable(Count + 1) 'titre[lieu]
         Dim T4 As New ClsTable(4) 'entete, parametres, vide, vide
         Dim P As String 'parametres
-        Dim t As String
-        Dim s As String
+        Dim Equipes As String
+        Dim Préparations As String
 
         T4.Add("[PARAMETRES]")
 
@@ -53,10 +53,10 @@ Friend Class ClsListeSites
 
             Dim T6 As New ClsTable(2)
 
-            s = lieu(EFenêtre.Préparation).Sauvegardes(lieu.ACatégorie)
-            t = lieu(EFenêtre.Inscription).Sauvegardes(lieu.ACatégorie)
+            Préparations = lieu(EFenêtre.Préparation).Sauvegardes(lieu.ACatégorie)
+            Equipes = lieu(EFenêtre.Inscription).Sauvegardes(lieu.ACatégorie)
 
-            If Not (String.IsNullOrEmpty(s) AndAlso String.IsNullOrEmpty(t)) Then
+            If Not (String.IsNullOrEmpty(Préparations) AndAlso String.IsNullOrEmpty(Equipes)) Then
 
                 'Info Rassemblement et Paramètres
 
@@ -66,15 +66,15 @@ Friend Class ClsListeSites
                 T7.Add("[PARAMETRES " & lieu.AName & "]")
 
                 T7.Add(lieu.Sauvegarde_Paramètres)
-                If Not String.IsNullOrEmpty(s) Then
+                If Not String.IsNullOrEmpty(Préparations) Then
                     T7.Add("[PREPARATIONS " & lieu.AName & "]")
-                    T7.Add(s)
+                    T7.Add(Préparations)
                 End If
 
                 If lieu.ACatégorie <> ECatégorie.U7 Then
-                    If Not String.IsNullOrEmpty(t) Then
+                    If Not String.IsNullOrEmpty(Equipes) Then
                         T7.Add("[EQUIPES " & lieu.AName & "]")
-                        T7.Add(t)
+                        T7.Add(Equipes)
                     End If
                 End If
 

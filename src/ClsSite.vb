@@ -312,18 +312,18 @@ Friend Class ClsSite
 
         Dim pb As Integer
         Dim Nb_Row As Integer
-        Dim Nb_Cahier As Integer
+        Dim Format_Page As Integer
         Dim NbSPC As Integer
         Dim Nb_Equipe As Integer
 
         If vButton Then
             pb = 40
             Nb_Row = 42
-            Nb_Cahier = 84
+            Format_Page = 84
         Else
             pb = 46
             Nb_Row = 46
-            Nb_Cahier = 104
+            Format_Page = 104
         End If
 
         ' The widths added below must match the number of cells each row adds for the same mode.
@@ -368,7 +368,7 @@ Friend Class ClsSite
         NbSPC = Nb_Row + SPC_Nombre_Page(Nb_Row, 10)
 
         Nb_Equipe = SourceClub.Count
-        Dim Cahier As New ClsImprimeCahier(1, Nb_Cahier, Nom_fichier, DimColonne.ToArray)
+        Dim Cahier As New ClsImprimeCahier(1, Format_Page, Nom_fichier, DimColonne.ToArray)
         Dim Feuille As ClsImprimeFeuille = Cahier.NewFeuille(SPC_Nombre_Page(Nb_Equipe, pb))
         Dim Page As New ClsImprimePage(NbSPC)
         Dim ptr As Integer = 0

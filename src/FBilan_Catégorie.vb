@@ -343,7 +343,7 @@ Partial Friend Class FBilan_Catégorie
         Dim AIndexColumnInitiale As Integer, AIndexColumn As Integer
         Dim ADouble As List(Of Double)
         Dim AMax As Integer, AMaxDossiers As Integer, AMaxLignes As Integer
-        Dim AID As Integer
+        Dim AFormatPage As Integer
         Dim AListeImprimeFeuille As List(Of ClsImprimeFeuille)
         Dim AImprimeFeuille As ClsImprimeFeuille
         Dim AImprimePage As ClsImprimePage
@@ -359,11 +359,11 @@ Partial Friend Class FBilan_Catégorie
             Case True
                 AMaxLignes = 39
                 AMaxDossiers = 41
-                AID = 84
+                AFormatPage = 84
             Case False
                 AMaxLignes = 45
                 AMaxDossiers = 45
-                AID = 104
+                AFormatPage = 104
         End Select
         ATitre = Me.U_Catégorie.Get_Enum(Of ModEnumération.ECatégorie).ToString & " " & Me.U_Joueurs.Get_Enum(Of ELJoueurs).ToString
 
@@ -439,7 +439,7 @@ Partial Friend Class FBilan_Catégorie
 
         Next
 
-        AImprimeCahier = New ClsImprimeCahier(1, AID, ModTables.CCartouche.Saison_Court(ATitre), ListeImprimePosition.ToArray)
+        AImprimeCahier = New ClsImprimeCahier(1, AFormatPage, ModTables.CCartouche.Saison_Court(ATitre), ListeImprimePosition.ToArray)
         AImprimeCahier.AddRange(AListeImprimeFeuille)
         Return AImprimeCahier
     End Function

@@ -219,16 +219,16 @@ Partial Friend Class FBilan_Saison
         Dim arSéparateur As Integer
         Dim arColonneSélect = New List(Of Boolean)(AFormat.Count)
 
-        Dim arNombreColonne As Integer
+        Dim arFormat As Integer
 
         If vButton Then
             arNombreLigne = 40
             arSéparateur = 42
-            arNombreColonne = 84
+            arFormat = 84
         Else
             arNombreLigne = 46
             arSéparateur = 46
-            arNombreColonne = 104
+            arFormat = 104
         End If
 
         ' This gives one flag per result slot, so the indexes match arClub(arIndex) below. The flag
@@ -244,7 +244,7 @@ Partial Friend Class FBilan_Saison
         Dim arNbLignes As Integer = arNombreLigne + ModSousProgrammes.SPC_Nombre_Page(arNombreLigne, 10)
         Dim arNbListe As Integer = vListe.Count
 
-        Dim arImprimeCahier As New ClsImprimeCahier(1, arNombreColonne, arCartoucheCourt, New ClsImprimePosition() {New ClsImprimePosition(New Double() {10, 190}), New ClsImprimePosition(New Double() {20, 20, 1, 13, 13, 13, 1, 13, 13, 13, 1, 13, 13, 13, 1, 13, 13, 13})})
+        Dim arImprimeCahier As New ClsImprimeCahier(1, arFormat, arCartoucheCourt, New ClsImprimePosition() {New ClsImprimePosition(New Double() {10, 190}), New ClsImprimePosition(New Double() {20, 20, 1, 13, 13, 13, 1, 13, 13, 13, 1, 13, 13, 13, 1, 13, 13, 13})})
 
         Dim arImprimeFeuille As ClsImprimeFeuille = arImprimeCahier.NewFeuille(ModSousProgrammes.SPC_Nombre_Page(arNbListe, arNombreLigne))
         Dim arImprimePage As New ClsImprimePage(arNbLignes)

@@ -261,7 +261,7 @@ Friend Class FSaisieInscriptions
     ''' </summary>
     Private Sub B_Ajouter_Club_Click(ByVal sender As Object, ByVal e As EventArgs) Handles B_Ajouter_Club.Click
         'Ajouter ou modifier le club avec l'équipe saisie.
-        Dim vNouveau As Boolean
+        Dim vExiste As Boolean
         Dim vNom As String
         '
         If U_Terrain.Get_Enum(Of ETerrain) = ETerrain.Sans OrElse U_Rang.Get_Enum(Of ERang) = ERang.Sans Then
@@ -288,21 +288,21 @@ Friend Class FSaisieInscriptions
         End If
         ' Renames the club to the typed name; this is how "Modifier Club" takes effect.
         AEquipes.AClub = vNom
-        ' vNouveau is True when the team is already in the club, that is, for an edit.
-        vNouveau = AEquipes.Contains(AEquipe)
+        ' vExiste is True when the team is already in the club, that is, for an edit.
+        vExiste = AEquipes.Contains(AEquipe)
         'Ajouter l'équipe uniquement si elle n'est pas encore dans la liste et possède un effectif.
-        If Not vNouveau AndAlso AEquipe.AMasculin + AEquipe.AFéminin <> 0 Then AEquipes.Add(AEquipe)
+        If Not vExiste AndAlso AEquipe.AMasculin + AEquipe.AFéminin <> 0 Then AEquipes.Add(AEquipe)
         ' Called on every add or edit, even when a zero-headcount team was left out.
         CChoix(EFenêtre.Inscription).Ajouter_Equipe(AEquipes)
         ' After a new team the panel is cleared. After an edit the team stays selected and focus
         ' returns to U_Masculin.
-        If Not vNouveau Then AEquipe = Nothing
+        If Not vExiste Then AEquipe = Nothing
         Call SP_Affichage_Equipe()
         Call SP_Affichage_Club()
         Call SP_Affichage_Poule(True)
         Call SP_Affichage_Saisie()
         Call SP_Positionnement()
-        If vNouveau AndAlso Not U_Masculin.Focused Then U_Masculin.Focus()
+        If vExiste AndAlso Not U_Masculin.Focused Then U_Masculin.Focus()
     End Sub
 
     ''' <summary>
@@ -848,7 +848,7 @@ Friend Class FSaisieInscriptions
         Dim vHCP1, vParité, vCSaisie As Integer
         Dim vLigneVille As ClsImprimeLigne
         Dim vNombreSalle, vHCP, vCPage, vNbCol As Integer
-        Dim vHEntete As Integer = 168
+        Dim vFormat As Integer = 168
         vArrayLargeur = New Double() {11, 7, 7, 1, 26, 26, 26, 0, 0, 0, 0, 0, 0, 0}
         Dim vMilieu As Integer
         Dim vTitre, vTitreFichier, vNomPlanning As String
@@ -865,7 +865,7 @@ Friend Class FSaisieInscriptions
             vHCoord = CInt(APageSize.Width * 0.254) - 30
         Else
             vCPage = 21
-            vHEntete += 1
+            vFormat += 1
             vArrayLargeur(0) = 11 + (10 - vSalle.ANbTerrain) * 13
             vHCoord = CInt(APageSize.Height * 0.254) - 30
         End If
@@ -891,7 +891,7 @@ Friend Class FSaisieInscriptions
         If vCSaisie = 1 Then vMilieu = CInt(vSalle.ANbPoule)
         vHCP = vCPage + SPC_Nombre_Page(vCPage, 10)
         vNombreSalle = vSalle.ANomVille.Count
-        Dim vImprimeCahier As New ClsImprimeCahier(1, vHEntete, vTitreFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {15, vHCoord}), New ClsImprimePosition(vArrayLargeur)})
+        Dim vImprimeCahier As New ClsImprimeCahier(1, vFormat, vTitreFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {15, vHCoord}), New ClsImprimePosition(vArrayLargeur)})
         Dim vFeuille As ClsImprimeFeuille = vImprimeCahier.NewFeuille(SPC_Nombre_Page(vNombreSalle, vCPage))
         Dim vImprimePage As New ClsImprimePage(vHCP)
         For Each vLColVille In vSalle.ANomVille
@@ -917,7 +917,7 @@ Friend Class FSaisieInscriptions
         Return vImprimeCahier
     End Function
 
-    Private Function SP_Imprime_Planning_Entête(ByVal C As ClsSalle, ByVal vNombre As Integer, ByVal vTitre As String, ByVal vSousTitre As String, ByRef vPage As Boolean) As ClsImprimePage
+    Private Function SP_Imprime_Planning_Entête(ByVal vSalle As ClsSalle, ByVal vNombre As Integer, ByVal vTitre As String, ByVal vSousTitre As String, ByRef vPage As Boolean) As ClsImprimePage
         'Entête du planning
         '
         Dim vImprimePage As New ClsImprimePage(9 + vNombre)
@@ -925,12 +925,12 @@ Friend Class FSaisieInscriptions
         'Terrains
         Dim vLigneEntete As ClsImprimeLigne = vImprimePage.NewLigne(2, True, 0, EFonts.Font09)
         vLigneEntete.Add(SNULL, 3)
-        vLigneEntete.Add("Terrain", CInt(C.ANbTerrain))
-        vLigneEntete = vImprimePage.NewLigne(CInt(C.ANbTerrain) + 2, True, 0, EFonts.Font09)
+        vLigneEntete.Add("Terrain", CInt(vSalle.ANbTerrain))
+        vLigneEntete = vImprimePage.NewLigne(CInt(vSalle.ANbTerrain) + 2, True, 0, EFonts.Font09)
         vLigneEntete.Add("Match", 2)
         vLigneEntete.Add(SNULL, 1)
-        For vCSaisie As Integer = 0 To CInt(C.ANbTerrain - 1)
-            vLigneEntete.Add(CStr(C.ASalle) & CETerrain.ETexte(vCSaisie + 1, C.ASalle - 1))
+        For vCSaisie As Integer = 0 To CInt(vSalle.ANbTerrain - 1)
+            vLigneEntete.Add(CStr(vSalle.ASalle) & CETerrain.ETexte(vCSaisie + 1, vSalle.ASalle - 1))
         Next vCSaisie
         vImprimePage.AddSéparateur()
         Return vImprimePage
@@ -950,7 +950,7 @@ Friend Class FSaisieInscriptions
         Dim vLColVilles As List(Of List(Of ClsSalleClubVille))
         Dim vLColVille As List(Of ClsSalleClubVille)
         Dim vNombreSalleOrg As Integer   'Nombre de lignes d'annonces par colonne sur une page
-        Dim vHCP, vCTerrain, vIndex, vNombreSalleImp, vNombreCol, vNbCol, vNombreSalle As Integer
+        Dim vFormat, vCTerrain, vIndex, vNombreSalleImp, vNombreCol, vNbCol, vNombreSalle As Integer
         Dim vImprimeCahier As ClsImprimeCahier
         Dim vFeuille As ClsImprimeFeuille
         Dim vImprimePage As ClsImprimePage
@@ -971,7 +971,7 @@ Friend Class FSaisieInscriptions
                 Case ENbTerrain._10 : vNombreSalleOrg = 4
                 Case Else : vNombreSalleOrg = 4
             End Select
-            vHCP = 84
+            vFormat = 84
         Else
             Select Case vSalle.ANbTerrain
                 Case ENbTerrain._3 : vNombreSalleOrg = 13
@@ -984,7 +984,7 @@ Friend Class FSaisieInscriptions
                 Case ENbTerrain._10 : vNombreSalleOrg = 4
                 Case Else : vNombreSalleOrg = 4
             End Select
-            vHCP = 104
+            vFormat = 104
         End If
         Select Case vType
             Case EChoixNom.Abrégé : vSousTitre = " Abrégé"
@@ -996,7 +996,7 @@ Friend Class FSaisieInscriptions
         vNomPlanning = "Salle " & CENbSalle.ETexte(vSalle.ASalle)
         ReDim vColNomVille(1), vColNomVilleN(1)
         vNombreSalle = vSalle.ANomVille.Count
-        vImprimeCahier = New ClsImprimeCahier(1, vHCP, vSousTitre, New ClsImprimePosition() {New ClsImprimePosition(New Double() {13, 187}), New ClsImprimePosition(New Double() {13, 6, 13, 14, 29, 29, 5, 6, 13, 14, 29, 29})})
+        vImprimeCahier = New ClsImprimeCahier(1, vFormat, vSousTitre, New ClsImprimePosition() {New ClsImprimePosition(New Double() {13, 187}), New ClsImprimePosition(New Double() {13, 6, 13, 14, 29, 29, 5, 6, 13, 14, 29, 29})})
         ' Each page holds vNombreSalleOrg entries per column times two columns.
         vFeuille = vImprimeCahier.NewFeuille(SPC_Nombre_Page(vNombreSalle, vNombreSalleOrg * vColNomVilleN.Length))
         Do While vCTerrain < vNombreSalle
@@ -1095,13 +1095,13 @@ Friend Class FSaisieInscriptions
         Dim vHCPSalle As Integer
         ' vNombrePoule is the number of courts per block, not a pool count.
         Dim vNombrePoule As Integer = 3
-        Dim vHCP As Integer
+        Dim vFormat As Integer
         Dim vNumeroPoule, vNomEquipe As String
         '
-        If vButton Then vHCP = 84 Else vHCP = 104
+        If vButton Then vFormat = 84 Else vFormat = 104
         Dim vTitre As String = "Terrains du rassemblement" & CChoix.Titre_Texte
         Dim vTFichier As String = "Terrains" & CChoix.Titre_Fichier
-        Dim vImprime As New ClsImprimeCahier(1, vHCP, vTFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {20, 180}), New ClsImprimePosition(New Double() {20, 12, 1, 22, 30, 1, 22, 30, 1, 22, 30})})
+        Dim vImprime As New ClsImprimeCahier(1, vFormat, vTFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {20, 180}), New ClsImprimePosition(New Double() {20, 12, 1, 22, 30, 1, 22, 30, 1, 22, 30})})
         Dim vFeuille As ClsImprimeFeuille = vImprime.NewFeuille(CInt(CChoix.ASalle))
         '
         Dim vImprimePage As New ClsImprimePage(vHCPPage)
@@ -1181,21 +1181,21 @@ Friend Class FSaisieInscriptions
         Dim vEquipClub As ClsListeEquipeClub
         Dim vClub As ClsEquipe
         Dim vReste, vI, vC, vP, vNombre, vR, vDemi As Integer
-        Dim vHCP1, vHCPSuite, vHCP As Integer
+        Dim vHCP1, vHCPSuite, vFormat As Integer
         If vButton Then
             vHCP1 = 41
             vHCPSuite = 43
-            vHCP = 84
+            vFormat = 84
         Else
             vHCP1 = 47
             vHCPSuite = 47
-            vHCP = 104
+            vFormat = 104
         End If
         Dim vTitre As String = "Clubs du rassemblement" & CChoix.Titre_Texte
         Dim vTFichier As String = "Clubs" & CChoix.Titre_Fichier
         vDemi = vHCP1 * 2
         vP = CChoix(EFenêtre.Inscription).Values.Count
-        Dim vImprime As New ClsImprimeCahier(1, vHCP, vTFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {20, 180}), New ClsImprimePosition(New Double() {20, 20, 1, 10, 30, 18, 1, 16, 16, 16, 1, 16, 16, 16})})
+        Dim vImprime As New ClsImprimeCahier(1, vFormat, vTFichier, New ClsImprimePosition() {New ClsImprimePosition(New Double() {20, 180}), New ClsImprimePosition(New Double() {20, 20, 1, 10, 30, 18, 1, 16, 16, 16, 1, 16, 16, 16})})
         Dim vFeuille As ClsImprimeFeuille = vImprime.NewFeuille(SPC_Nombre_Page(vP, vHCP1))
         Dim vImprimePage As New ClsImprimePage(vDemi)
         Dim vResultat As String

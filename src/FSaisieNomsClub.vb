@@ -190,11 +190,11 @@ Friend Class FSaisieNomsClub
 #Region "Impression"
   Private Function SP_Imprime_Liste(vButton As Boolean) As ClsImprimeCahier
     Dim WOrientationPortrait As Boolean
-    Dim WLignesCP As Integer, WLignesSP As Integer, WLignesTT As Integer
+    Dim WLignesCP As Integer, WLignesSP As Integer, WFormat As Integer
     If vButton Then
-      WLignesCP = 42 : WLignesSP = 43 : WLignesTT = 84
+      WLignesCP = 42 : WLignesSP = 43 : WFormat = 84
     Else
-      WLignesCP = 47 : WLignesSP = 47 : WLignesTT = 104
+      WLignesCP = 47 : WLignesSP = 47 : WFormat = 104
     End If
     '
     Dim WIndexP As Integer, WIndexL As Integer, WMaxL As Integer, WNbrLig As Integer, WModuloSplit As Integer, WSomme As Integer, WIndexD As Integer, WNbrPag As Integer, WNbrLigD As Integer, WNbrColonne As Integer
@@ -206,7 +206,7 @@ Friend Class FSaisieNomsClub
     WModuloSplit = (WLignesSP + SPC_Nombre_Page(WLignesSP, 10))
     '
     WMaxL = WListeNom.Count
-    Dim WCahier As New ClsImprimeCahier(1, WLignesTT, WTitre, New ClsImprimePosition(New Double() {20, 175}), New ClsImprimePosition(New Double() {35, 0, 20, 50, 5, 20, 50}))
+    Dim WCahier As New ClsImprimeCahier(1, WFormat, WTitre, New ClsImprimePosition(New Double() {20, 175}), New ClsImprimePosition(New Double() {35, 0, 20, 50, 5, 20, 50}))
     Dim WFeuille As ClsImprimeFeuille = WCahier.NewFeuille(SPC_Nombre_Page(WMaxL, (WLignesCP * 2)))
     Dim WImprimePage As New ClsImprimePage(WModuloSplit)
     While (WIndexL < WMaxL)

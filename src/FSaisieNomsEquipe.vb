@@ -354,7 +354,7 @@ Partial Class FSaisieNomsEquipe
         Dim vTailleNom As Integer
         Dim vRestant As Integer
 
-        Dim vImprimeMax As Integer
+        Dim vFormat As Integer
         Dim vTaille As Integer
         Dim vColumn() As ClsNomEquipe
         Dim vColumnIndex() As Integer
@@ -369,11 +369,11 @@ Partial Class FSaisieNomsEquipe
         If vButton Then
             vLigneMax = 42
             vPageMax = 43
-            vImprimeMax = 84
+            vFormat = 84
         Else
             vLigneMax = 47
             vPageMax = 47
-            vImprimeMax = 104
+            vFormat = 104
         End If
 
         vTitre = "Nom des équipes"
@@ -385,7 +385,7 @@ Partial Class FSaisieNomsEquipe
         vTailleNom = vPageMax + SPC_Nombre_Page(vPageMax, 10)
         vTaille = AModifié.Count
 
-        vImprimeCahier = New ClsImprimeCahier(1, vImprimeMax, vTitre,
+        vImprimeCahier = New ClsImprimeCahier(1, vFormat, vTitre,
                                                {New ClsImprimePosition({20, 180}),
                                                 New ClsImprimePosition({20, 0, 10, 30, 5, 10, 30, 5, 10, 30, 5, 10, 30})})
 
