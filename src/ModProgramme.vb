@@ -21,8 +21,7 @@ Module ModProgramme
 				SPC_Debugger("fem") = String.Empty
 				CDecimalSeparator = My.Application.Culture.NumberFormat.NumberDecimalSeparator
 				CTextInfo = Globalization.CultureInfo.CurrentCulture.TextInfo
-				' Same character as SEP1.
-				SNULL = "¹"
+				SNULL = SEP1
 				SLF = Convert.ToChar(CLF)
 				SCR = Convert.ToChar(CCR)
 				SCRLF = SCR & SLF
@@ -42,8 +41,8 @@ Module ModProgramme
 				CChangement = CFichier_Ini.Lecture_Ligne("PARAMETRES", "VERSION", String.Empty) <> lVersion
 				' Default bounds are "160¹5¹1216¹824", taken from CTaille_Feuille.
 				CFormBounds = New ClsFormBounds(CFichier_Ini.Lecture_Ligne("PARAMETRES", "BOUNDS", "160¹5¹" & CTaille_Feuille.Width & "¹" & CTaille_Feuille.Height))
-				' Only "1" maps to 1; any other stored value, including a corrupt one, maps to 0.
-				CFond = CType(If(CFichier_Ini.Lecture_Ligne("PARAMETRES", "FOND", "1") <> "1", 0, 1), EFond)
+				' Only "1" gives GrisFoncé; any other stored value, including a corrupt one, gives GrisClair.
+				CFond = If(CFichier_Ini.Lecture_Ligne("PARAMETRES", "FOND", "1") <> "1", EFond.GrisClair, EFond.GrisFoncé)
 				CKnBackButton = If(CFond = EFond.GrisFoncé, KnownColor.Gray, KnownColor.Control)
 				CKnForeButton = If(CFond = EFond.GrisFoncé, KnownColor.Window, KnownColor.ControlText)
 				Dim lForm As New FPrincipale
@@ -161,14 +160,14 @@ Module ModProgramme
 
 		Try
 
-			Dim Reader As New IO.FileInfo(vFichier)
+			Dim lInfo As New IO.FileInfo(vFichier)
 
-			If Reader.Exists Then
+			If lInfo.Exists Then
 
 				' Opening and closing checks that the file can be read; any failure gives an empty
 				' string, so the version label has no date.
-				Reader.OpenRead.Close()
-				Return $" du {Reader.LastWriteTime.ToString(CDateLong)}"
+				lInfo.OpenRead.Close()
+				Return $" du {lInfo.LastWriteTime.ToString(CDateLong)}"
 
 			Else
 
@@ -195,15 +194,15 @@ Module ModProgramme
 			SPC_Debugger_Ecriture("Debugger", "txt", String.Empty) = Value
 		End Set
 	End Property
-	Public WriteOnly Property SPC_Debugger(vExtenxion As String) As String
+	Public WriteOnly Property SPC_Debugger(vExtension As String) As String
 		Set
-			SPC_Debugger_Ecriture("Debugger", vExtenxion, String.Empty) = Value
+			SPC_Debugger_Ecriture("Debugger", vExtension, String.Empty) = Value
 		End Set
 	End Property
-	Public WriteOnly Property SPC_Debugger_Ecriture(vFichier As String, vExtenxion As String, vIndex As String) As String
+	Public WriteOnly Property SPC_Debugger_Ecriture(vFichier As String, vExtension As String, vIndex As String) As String
 		Set
 			' An empty index gives "Debugger.txt"; index "2" gives "Debugger 2.txt".
-			SPP_Fichier_Ecriture(SPP_Nom_Fichier(Environment.CurrentDirectory(), $"{String.Concat(vFichier, " ", vIndex).Trim()}.{vExtenxion}")) = Value
+			SPP_Fichier_Ecriture(SPP_Nom_Fichier(Environment.CurrentDirectory(), $"{String.Concat(vFichier, " ", vIndex).Trim()}.{vExtension}")) = Value
 		End Set
 	End Property
 	Public WriteOnly Property SPP_Fichier_Ecriture(vPath As String) As String

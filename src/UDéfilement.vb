@@ -29,7 +29,7 @@ Partial Friend Class UDéfilement
     '***************************************************************************
     Public Sub New()
         MyBase.New()
-        'Manipulations rÈalisÈes par le concepteur
+        'Manipulations réalisées par le concepteur
         InitializeComponent()
 
         ATexte = "Défilement"
@@ -94,7 +94,7 @@ Partial Friend Class UDéfilement
     End Sub
 
     '***************************************************************************
-    'Modification de la caractÈristique Police
+    'Modification de la caractéristique Police
     '***************************************************************************
     Private Sub Me_FontChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.FontChanged
         AFont = Font
@@ -102,7 +102,7 @@ Partial Friend Class UDéfilement
     End Sub
 
     '***************************************************************************
-    'Gestion du dÈfilement
+    'Gestion du défilement
     '***************************************************************************
     Private Sub V_Tempo_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles V_Tempo.Tick
         ' One step per paint. The timer is stopped here and restarted only at the end of Me_Paint,
@@ -122,7 +122,7 @@ Partial Friend Class UDéfilement
     End Sub
 
     '***************************************************************************
-    'Dessin du contrÙle
+    'Dessin du contrôle
     '***************************************************************************
     Private Sub Me_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles MyBase.Paint
         With e.Graphics
@@ -160,7 +160,7 @@ Partial Friend Class UDéfilement
 #Region "Propriétés"
 
     '***************************************************************************
-    'ModilitÈ - texte affichÈ
+    'Modilité - texte affiché
     '***************************************************************************
     <ComponentModel.DefaultValue("Défilement")>
     Public Property ValeurTexte() As String
@@ -175,7 +175,7 @@ Partial Friend Class UDéfilement
     End Property
 
     '***************************************************************************
-    'ModilitÈ - couleur de fond
+    'Modilité - couleur de fond
     '***************************************************************************
     Public WriteOnly Property ValeurFond() As Color
         Set
@@ -275,7 +275,7 @@ Partial Friend Class UDéfilement
 #Region "Méthodes Privées"
 
     '***************************************************************************
-    'Calcul de la largeur du texte ‡ dÈfiler
+    'Calcul de la largeur du texte à défiler
     '***************************************************************************
     Private Sub SP_Init_Width()
         With (New Label())
