@@ -3,13 +3,13 @@ Friend Class FSaisieSites
     '1° CHAMPS CONTROLES => INDEX, DATE, VILLE.
     '2° SI CONFERENCE OU CATEGORIE SONT MODIFIEES, CALCULE ET MODIFIE L'INDEX DU RASSEMBLEMENT.
 
-    Private ASites As ClsSite
+    Private ASite As ClsSite
     Public ADimension As ClsFormTaille
 
     ''' <summary>
-    ''' Me_Load reads ASites and ADimension, so both are set here before the form is shown.
+    ''' Me_Load reads ASite and ADimension, so both are set here before the form is shown.
     ''' </summary>
-    Public Overloads Function ShowDialog(ByVal vSites As ClsSite, ByRef vRésultat As ClsTable) As DialogResult
+    Public Overloads Function ShowDialog(ByVal vSite As ClsSite, ByRef vRésultat As ClsTable) As DialogResult
         '#######################
         'DECLARATION DES VARIABLES
         '#######################
@@ -17,7 +17,7 @@ Friend Class FSaisieSites
         'OBJET => Propriétés de la forme.
         ADimension = New ClsFormTaille(Me)
         'OBJET => Collection de données de la forme.
-        ASites = vSites
+        ASite = vSite
         '#############
         'ACTIONS
         '############
@@ -53,7 +53,7 @@ Friend Class FSaisieSites
         '###########
 
         '1° ASSIGNATION DES VALEURS DU RASSEMBLEMENT VERS LES CHAMPS.
-        With ASites
+        With ASite
             'Préparation des combos.
             U_Saison.Texte_Initialisation = .ASaison.ToString
             U_Catégorie.Enum_Initialisation(ADimension, CECatégorie.Get_Combos) = .ACatégorie
@@ -184,7 +184,7 @@ Friend Class FSaisieSites
         '1° CONTROLE LA MODIFICATION ET LA VALIDITE DES CHAMPS.
         '2° POSITIONNEMENT DU BOUTON VALIDER
         'ACTION SUR LE BOUTON VALIDER.
-        Dim vValest As Boolean = True '=> Prépare le parcours des champs du formulaire pour fixer la validité.
+        Dim vValide As Boolean = True '=> Prépare le parcours des champs du formulaire pour fixer la validité.
         ' Conference and category only count toward the change; index, date and site also count
         ' toward validity.
         Dim vModification As Boolean = False '=> Prépare le parcours des champs du formulaire pour vérifier si un champ a été modifié.
@@ -192,13 +192,13 @@ Friend Class FSaisieSites
         'ACTION SUR LES DIFFERENTS CHAMPS.
         U_Catégorie.Modifier(vModification)
         U_Conférence.Modifier(vModification)
-        U_Index.PrésentModifier(vValest, vModification)
-        U_Date.PrésentModifier(vValest, vModification)
-        U_Club.PrésentModifier(vValest, vModification)
+        U_Index.PrésentModifier(vValide, vModification)
+        U_Date.PrésentModifier(vValide, vModification)
+        U_Club.PrésentModifier(vValide, vModification)
 
 
         'CONTROLE LA VALIDE DU FORMULAIRE EN FONCTION DE LA MODIFICATION OU LA VALIDITE DES INFORMATIONS.
-        B_Valider.Enabled = If(Not vValest, False, vModification)
+        B_Valider.Enabled = If(Not vValide, False, vModification)
     End Sub
     ''' <summary>
     ''' Returns the lowest free index from 1 for the chosen conference and category. Example: used
@@ -222,7 +222,7 @@ Friend Class FSaisieSites
 
         'Extrait la collection si existe.
         'SAISON DEJA EXISTANTE => LISTE FOURNIE.
-        If CListeSaison.TryGetValue(ASites.ASaison, vListeSite) Then
+        If CListeSaison.TryGetValue(ASite.ASaison, vListeSite) Then
 
 
             '======I° LISTE DES INDEX POSSIBLES A PARTIR DE 1°========================================================================
