@@ -73,10 +73,10 @@ Friend Class FProjection
 
         AChoix = EChoixNom.Nom
 
-        Me.BackColor = CChoix.AProjection(0)
+        Me.BackColor = CChoix.AProjection(ECouleurs.Arrière_Plan)
         Me.Text = "Rassemblement Mini-Basket du JALMELIA : " & CChoix.ACatégorie.ToString
 
-        B_Quitter.ForeColor = CChoix.AProjection(3)
+        B_Quitter.ForeColor = CChoix.AProjection(ECouleurs.Grille_Cadre)
 
         ' Order matters: AFontGrid must exist before the grid styles use it, and the columns must
         ' exist before the rows are filled and the font is fitted.
@@ -85,13 +85,13 @@ Friend Class FProjection
         Me.SP_Affichage_Rassemblement()
 
         With V_Défilement
-            .ValeurFond = CChoix.AProjection(1)
-            .Ecriture = CChoix.AProjection(2)
+            .ValeurFond = CChoix.AProjection(ECouleurs.Défilement_Fond)
+            .Ecriture = CChoix.AProjection(ECouleurs.Défilement_Ecriture)
 
             .ValeurTexte = ASalle.ADéfilement
         End With
 
-        U_Logo.Valeur_Fond = CChoix.AProjection(0)
+        U_Logo.Valeur_Fond = CChoix.AProjection(ECouleurs.Arrière_Plan)
 
         ' Sizing on resize is enabled only now that the grid is complete.
         AFlagTerrain = False
@@ -187,8 +187,8 @@ Friend Class FProjection
             .AllowUserToResizeColumns = False
             .AllowUserToResizeRows = False
 
-            .BackgroundColor = CChoix.AProjection(6)
-            .GridColor = CChoix.AProjection(7)
+            .BackgroundColor = CChoix.AProjection(ECouleurs.Grille_Fond)
+            .GridColor = CChoix.AProjection(ECouleurs.Grille_Ecriture)
 
             .BorderStyle = Windows.Forms.BorderStyle.Fixed3D
             .CellBorderStyle = Windows.Forms.DataGridViewCellBorderStyle.Raised
@@ -207,10 +207,10 @@ Friend Class FProjection
             With .DefaultCellStyle
                 .Alignment = Windows.Forms.DataGridViewContentAlignment.MiddleCenter
                 .Font = AFontGrid
-                .BackColor = CChoix.AProjection(6)
-                .ForeColor = CChoix.AProjection(7)
-                .SelectionBackColor = CChoix.AProjection(4)
-                .SelectionForeColor = CChoix.AProjection(5)
+                .BackColor = CChoix.AProjection(ECouleurs.Grille_Fond)
+                .ForeColor = CChoix.AProjection(ECouleurs.Grille_Ecriture)
+                .SelectionBackColor = CChoix.AProjection(ECouleurs.Sélection_Fond)
+                .SelectionForeColor = CChoix.AProjection(ECouleurs.Sélection_Ecriture)
                 .WrapMode = Windows.Forms.DataGridViewTriState.True
                 .Padding = New Windows.Forms.Padding(0)
             End With
@@ -218,8 +218,8 @@ Friend Class FProjection
             vColumnStyle = New Windows.Forms.DataGridViewCellStyle With
                 {.Alignment = Windows.Forms.DataGridViewContentAlignment.MiddleCenter,
                  .Font = AFontGrid,
-                 .BackColor = CChoix.AProjection(3),
-                 .ForeColor = CChoix.AProjection(7)}
+                 .BackColor = CChoix.AProjection(ECouleurs.Grille_Cadre),
+                 .ForeColor = CChoix.AProjection(ECouleurs.Grille_Ecriture)}
 
             ' Header selection colours equal the normal ones, so headers never look selected.
             With vColumnStyle
@@ -394,8 +394,8 @@ Friend Class FProjection
                     Select Case vColumn
                         Case 0, 1
                             With vDataGridViewCell.Style
-                                .BackColor = CChoix.AProjection(3)
-                                .ForeColor = CChoix.AProjection(7)
+                                .BackColor = CChoix.AProjection(ECouleurs.Grille_Cadre)
+                                .ForeColor = CChoix.AProjection(ECouleurs.Grille_Ecriture)
                             End With
                     End Select
                 Next
