@@ -37,8 +37,8 @@ Partial Class FSaisieNomsEquipe
         SP_Grille_Initialisation()
 
         ' ASaison is filled in the order of CListeSaison.Values, but it is read by season number
-        ' at 58 and 93. CListeSaison must therefore hold every ESaison in enum order, or the wrong
-        ' site list is shown.
+        ' on loading and on each change of season. CListeSaison must therefore hold every ESaison
+        ' in enum order, or the wrong site list is shown.
         ASaison = New List(Of ClsCombos)(CESaison.Count)
         For Each vListeSites In CListeSaison.Values
             vCombos = New ClsCombos(vListeSites.Count)
@@ -222,7 +222,7 @@ Partial Class FSaisieNomsEquipe
         vListeSaison = Nothing
 
         '1 - tri de la liste d'origine
-        AModifié.Sort(New Comparaison_NomEquipe(0)) 'Tri original
+        AModifié.Sort(New Comparaison_NomEquipe(ELTri.Rang)) 'Tri original
 
         '2 - initialise Utilisé
         For Each vNomEquipe In AModifié
