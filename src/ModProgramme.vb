@@ -67,7 +67,7 @@ Module ModProgramme
 
 	End Sub
 
-#Region " Initilialisations "
+#Region " Initialisations "
 	Public Sub SPP_Initialisation()
 
 		Dim lListe() As Bitmap = {My.Resources.I_Logo_JALMELIA,
